@@ -1,0 +1,57 @@
+Partial Class formConfiguration
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TaxCodes_Button_Synchronize As Button
+    Friend WithEvents Options_TabPage As TabPage
+    Friend WithEvents Options_CheckBox_DisableWarningMessages As CheckBox
+    Friend WithEvents EntityUseCodes_TabPage As TabPage
+    Friend WithEvents EntityUseCodes_ListView_Customers As ListView
+    Friend WithEvents lvCustomersCustomerID As ColumnHeader
+    Friend WithEvents lvCustomersEntityUseCode As ColumnHeader
+    Friend WithEvents lvCustomersDescription As ColumnHeader
+    Friend WithEvents EntityUseCodes_Label_1 As Label
+    Friend WithEvents EntityUseCodes_Button_CustomerSynchronize As Button
+    Friend WithEvents About_LinkLabel_HelpCenter As LinkLabel
+    Friend WithEvents About_Label_5 As Label
+    Friend WithEvents Options_Label_2 As Label
+    Friend WithEvents Options_ComboBox_DefaultTransactionDateRange As ComboBox
+    Friend WithEvents Sage_Button_QueryAccounts As Button
+    Friend WithEvents Sage_Button_ShowCompanies As Button
+    Friend WithEvents Conn_Account_Label_ID As Label
+    Friend WithEvents Conn_Account_Label_AccountName As Label
+    Friend WithEvents Conn_Account_Label_1 As Label
+    Friend WithEvents Conn_Account_Label_Status As Label
+    Friend WithEvents Conn_Account_Label_3 As Label
+    Friend WithEvents Conn_Account_Label_Starts As Label
+    Friend WithEvents Conn_Account_Label_4 As Label
+    Friend WithEvents Conn_GroupBox_Account As GroupBox
+    Friend WithEvents Conn_Account_Label_6 As Label
+    Friend WithEvents Conn_Account_Label_LastModified As Label
+    Friend WithEvents Conn_Other_Label_AvaTaxApiServerVersion As Label
+    Friend WithEvents Conn_Other_Label_2 As Label
+    Friend WithEvents Conn_Other_Label_MachineName As Label
+    Friend WithEvents Conn_Other_Label_AvaTaxClient As Label
+    Friend WithEvents Conn_Other_Label_4 As Label
+    Friend WithEvents Conn_Other_Label_1 As Label
+    Friend WithEvents Conn_GroupBox_Authentication As GroupBox
+    Friend WithEvents Conn_Authentication_Label_AuthenticationAccountId As Label
+    Friend WithEvents Conn_Authentication_Label_AuthenticationName As Label
+    Friend WithEvents Conn_Authentication_Label_AuthenticationType As Label
+    Friend WithEvents Conn_Authentication_Label_Authenticated As Label
+    Friend WithEvents Conn_Authentication_Label_4 As Label
+    Friend WithEvents Conn_Authentication_Label_3 As Label
+    Friend WithEvents Conn_Authentication_Label_2 As Label
+    Friend WithEvents Conn_Authentication_Label_1 As Label
+    Friend WithEvents Conn_GroupBox_Other As GroupBox
+    Friend WithEvents Conn_Other_Label_Connector As Label
+    Friend WithEvents Conn_Other_Label_3 As Label
+    Friend WithEvents Conn_Environment_RadioButton_Sandbox As RadioButton
+    Friend WithEvents Conn_Environment_RadioButton_Production As RadioButton
+    Friend WithEvents Conn_Security_TextBox_LicenseKey As TextBox
+    Friend WithEvents Conn_Security_Label_LicenseKey As Label
+    Friend WithEvents Conn_Security_TextBox_AccountID As TextBox
+    Friend WithEvents Conn_Security_Label_AccountID As Label
+    Friend WithEvents Conn_GroupBox_Environment As GroupBox
+    Friend WithEvents Conn_Security_Label_Title As Label
+    Friend WithEvents Conn_Security_RadioButton_ByUsernamePassword As RadioButton
+End Class

@@ -1,0 +1,106 @@
+''' <summary>
+''' The three GUIDs below identify this class to COM clients. Changing any of them breaks existing
+''' registrations and callers.
+''' </summary>
+<ComClass(cls_S1ActMap.ClassId, cls_S1ActMap.InterfaceId, cls_S1ActMap.EventsId)> _
+Public Class cls_S1ActMap
+
+    Public Const ClassId As String = "11a1502d-3fb3-414b-96bb-af162ff8720c"
+    Public Const InterfaceId As String = "62eba31b-5b72-4163-a540-973bcbbeb25d"
+    Public Const EventsId As String = "4b536265-4fc0-4fd2-a17d-f35065e57fbf"
+
+    Private pm_BackByteTP As Short
+    Private pm_BankSysVersion As Double 'BK_SYS_VER
+    Private pm_S1BKAcctOffset As Short 'BK_ACCTCODE  - This value will relate to the Sage50 Account Codes file
+    Private pm_S1AcctOffset As Short
+    Private pm_UnknownAct As Short
+
+    ''' <summary>
+    ''' Call this before using any property, because it sets the byte area and the field offsets.
+    ''' </summary>
+    Public Function Initialize(ByVal pbNumber As Short) As Boolean
+        '-------------------------------------------------------------------------------------------------------
+        'Just initialize the localized code:
+        pm_BackByteTP = pbNumber
+        ' A negative area number returns False with the version and offsets left unset.
+        If Not pm_BackByteTP >= 0 Then Return False
+        ' The offsets depend on this area's version, so this read must come before
+        ' SetOffsetsForMapTypelvl.
+        pm_BankSysVersion = Globals.V2_ByteAreas(pm_BackByteTP).BankSysVer
+        SetOffsetsForMapTypelvl()
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Always returns 0. FillByteArea gets the whole area number, not this record's offsets.
+    ''' </summary>
+    Public Function ClearRecord() As Short
+        '-------------------------------------------
+        Call Globals.FillByteArea(pm_BackByteTP)
+        Return 0
+    End Function
+
+    Private Sub SetOffsetsForMapTypelvl()
+        '-------------------------------------------------------------------------------------------------------
+        'NOTE: Mapping file format can change with the BKSystem type and the Sage50 version
+        '      BK_ACCTCODE  (integer): This value will relate directly to the Sage50 Account Codes file
+        Select Case pm_BankSysVersion
+            ' The threshold is 24 here but 25 in cls_BankActIDMap, even though the offsets are the
+            ' same.
+            Case Is >= 24
+                '------------------------------------------------------------------------------------------------------------
+                'NOTE: Both 50 accounts and Sage 1 map to the same type bytes and offsets. Make sure they are different
+                pm_S1BKAcctOffset = 0
+                ' Layout: record number at 0, then 17-character IDs at 4 and 20, so the IDs start
+                ' 16 bytes apart.
+                pm_S1AcctOffset = 4  'Name = 20 : Everything else = 4
+                pm_UnknownAct = 20
+            ' Older versions get -1 offsets, which the properties still pass to the Globals
+            ' helpers.
+            Case Else
+                pm_S1BKAcctOffset = -1
+                pm_S1AcctOffset = -1
+                pm_UnknownAct = -1
+        End Select
+    End Sub
+
+#Region "Public Properties"
+    Public Property RecordNumber() As Integer
+        '-----------------------------------------------------------------------------------
+        Get
+            Return Globals.V2_IntData(pm_BackByteTP, pm_S1BKAcctOffset)
+        End Get
+        Set(value As Integer)
+            Globals.V2_SetIntData(pm_BackByteTP, pm_S1BKAcctOffset, value)
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Stored at pm_S1AcctOffset (4).
+    ''' </summary>
+    Public Property SageOneAcntID() As String
+        '-----------------------------------------------------------------------------------
+        Get
+            Return Globals.V2_SeqAccount(pm_BackByteTP, pm_S1AcctOffset, 17)
+        End Get
+        Set(value As String)
+            Globals.V2_SetSeqAccount(pm_BackByteTP, pm_S1AcctOffset, value, 17)
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Stored at pm_UnknownAct (20).
+    ''' </summary>
+    Public Property AccountID() As String
+        '-----------------------------------------------------------------------------------
+        Get
+            Return Globals.V2_SeqAccount(pm_BackByteTP, pm_UnknownAct, 17)
+        End Get
+        Set(value As String)
+            Globals.V2_SetSeqAccount(pm_BackByteTP, pm_UnknownAct, value, 17)
+        End Set
+    End Property
+
+#End Region
+
+End Class
