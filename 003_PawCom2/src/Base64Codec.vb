@@ -368,7 +368,7 @@ Module Base64Codec
         ' there and yields String.Empty.
         outPos = -1
         If length <> 0 Then
-            groupCount = 1 + CInt((length - 1) / 3)
+            groupCount = 1 + (length - 1) \ 3
             For index = 1 To length
                 codes(index - 1) = Asc(Mid(source, index, 1))
             Next
@@ -477,7 +477,7 @@ Module Base64Codec
         End If
 
         Encode = String.Empty
-        For index = 0 To outPos - 1
+        For index = 0 To outPos
             Encode &= Chr(output(index))
         Next
 

@@ -58,7 +58,7 @@ Public NotInheritable Class Encryption
     Dim unencryptedBytes As Byte() = New Byte(columnWidth - 1) {}
     For index As Integer = 0 To columnWidth - 1
       If index < value.Length Then
-        unencryptedBytes(index) = CByte(Val(value.Chars(index)))
+        unencryptedBytes(index) = CByte(AscW(value.Chars(index)))
       Else
         unencryptedBytes(index) = 0
       End If
@@ -238,7 +238,7 @@ Public NotInheritable Class Encryption
   Public Shared Function EncodeAndEncrypt(ByVal value As String, ByVal level As EncryptionLevel, ByVal keyBytes As Byte()) As String
     Dim unencryptedBytes As Byte() = New Byte(value.Length - 1) {}
     For index As Integer = 0 To value.Length - 1
-      unencryptedBytes(index) = CByte(Val(value.Chars(index)))
+      unencryptedBytes(index) = CByte(AscW(value.Chars(index)))
     Next
 
     Return EncodeAndEncrypt(unencryptedBytes, level, keyBytes)
@@ -270,12 +270,12 @@ Public NotInheritable Class Encryption
   Public Shared Function EncodeAndEncrypt(ByVal value As String, ByVal level As EncryptionLevel, ByVal key As String) As String
     Dim keyBytes As Byte() = New Byte(key.Length - 1) {}
     For index As Integer = 0 To key.Length - 1
-      keyBytes(index) = CByte(Val(key.Chars(index)))
+      keyBytes(index) = CByte(AscW(key.Chars(index)))
     Next
 
     Dim unencryptedBytes As Byte() = New Byte(value.Length - 1) {}
     For index As Integer = 0 To value.Length - 1
-      unencryptedBytes(index) = CByte(Val(value.Chars(index)))
+      unencryptedBytes(index) = CByte(AscW(value.Chars(index)))
     Next
 
     Return EncodeAndEncrypt(unencryptedBytes, level, keyBytes)
@@ -284,7 +284,7 @@ Public NotInheritable Class Encryption
   Public Shared Function EncodeAndEncrypt(ByVal valueBytes As Byte(), ByVal level As EncryptionLevel, ByVal key As String) As String
     Dim keyBytes As Byte() = New Byte(key.Length - 1) {}
     For index As Integer = 0 To key.Length - 1
-      keyBytes(index) = CByte(Val(key.Chars(index)))
+      keyBytes(index) = CByte(AscW(key.Chars(index)))
     Next
 
     Return EncodeAndEncrypt(valueBytes, level, keyBytes)
