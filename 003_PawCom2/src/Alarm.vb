@@ -69,10 +69,10 @@ Public Class Alarm
 
     Public Property AlertIndex() As Integer
         Get
-            Return bpt(mlDBNumber, blIndex4Offset)
+            Return bpq(mlDBNumber, blIndex4Offset)
         End Get
         Set(ByVal value As Integer)
-            bqq(mlDBNumber, blIndex4Offset, value)
+            bqo(mlDBNumber, blIndex4Offset, CShort(value))
         End Set
     End Property
 

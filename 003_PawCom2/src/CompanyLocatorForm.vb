@@ -309,7 +309,7 @@ Friend Class CompanyLocatorForm
 
                         End Try
                     End If
-                ElseIf sUser = "Network" Then
+                ElseIf sUser.ToUpper = "NETWORK" Then
                     Try
                         Dim lname As String = "Software\Pegasus\Common\SystemSetup"
                         Dim key0 As Microsoft.Win32.RegistryKey

@@ -141,15 +141,11 @@ Friend NotInheritable Class CustomerSearchForm
         '
         rv = btrTable.btGetFirst(0, 0)
 
-        ' Prepare the light-weight table
-        '
-        lstCustomers.VirtualListSize = btrTable.NumberOfRecords
-
         ' This clears the designer's "--" placeholder, because the select button can return this
         ' label's text as the customer ID.
         lblSearch.Text = String.Empty
 
-        TotalCustomers = lstCustomers.VirtualListSize
+        TotalCustomers = btrTable.NumberOfRecords
 
         ' This gives indices 0 to TotalCustomers - 1, e.g. 250 records give 0..249; zero records
         ' give an empty array.
@@ -183,6 +179,9 @@ Friend NotInheritable Class CustomerSearchForm
                 Err.Raise(vbObjectError + 1, "CustomerLookup", "Unable to Detect Product Description" & vbCrLf & ex.Message)
             End Try
         Next
+        ' Prepare the light-weight table, once the rows are there to show
+        '
+        lstCustomers.VirtualListSize = TotalCustomers
         ' End of Preparing Customer Lookup.
 
         ' Cleanup

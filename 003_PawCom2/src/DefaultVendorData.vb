@@ -374,7 +374,7 @@
         Set(value As Byte)
             Dim IndexCopy As Short
             IndexCopy = DimWithinBounds(1, m_ETailLength, Index) - 1
-            PBEPutShort(pbNum, m_ETailOffset + IndexCopy, value)
+            PBEPutByte(pbNum, m_ETailOffset + IndexCopy, value)
         End Set
     End Property
 
@@ -603,8 +603,8 @@
             m_ETailOffset = 288
             m_ETailLength = 2778
         ElseIf dDBVer >= 8 Then
-            ' This layout covers versions 8 to 10. It has no account indexes, TermsChargeInterest
-            ' or PurchaseAccountIndex, and Internal2 is not assigned here.
+            ' This layout covers versions 8 to 10. It has no account indexes, TermsChargeInterest,
+            ' PurchaseAccountIndex or Internal2.
             m_EIndexOffset = 0
             m_EGUIDOffset = -1
             m_ELastUpdateCounterOffset = -1
@@ -625,6 +625,7 @@
             m_EDueOnDayOfNextMonthOffset = 203
             m_EDueAtEndOfMonthOffset = 204
             m_ELastPONumberOffset = 205
+            m_EInternal2Offset = -1
             m_ECustomFieldEnabledOffset = 221
             m_EPurchaseAccountIndexOffset = -1
             m_ENextTicketOffset = -1

@@ -96,11 +96,8 @@ Partial Class EmployeeLookupForm
         ' another row remains, so reads stop at the counted total.
         rc = Employee_btr.btGetFirst(0, 0)
 
-        ' VirtualListSize must equal the array length, because RetrieveVirtualItem indexes the
-        ' array by row number.
-        EmployeeList.VirtualListSize = Employee_btr.NumberOfRecords
         SearchLabel.Text = String.Empty
-        AllRecs = EmployeeList.VirtualListSize
+        AllRecs = Employee_btr.NumberOfRecords
         ' With zero records this gives an empty array, the loop does not run and the list shows
         ' nothing.
         ReDim EmployeeListLVI(AllRecs - 1)
@@ -124,6 +121,9 @@ Partial Class EmployeeLookupForm
                 Err.Raise(vbObjectError + 1, "frmPopupForm", "There was a problem while filling in the employee information in the popup Form" & ex.Message)
             End Try
         Next RecordIndex
+        ' VirtualListSize must equal the array length, because RetrieveVirtualItem indexes the
+        ' array by row number; it is set once the rows are there to show.
+        EmployeeList.VirtualListSize = AllRecs
 
         Employee_btr.btClose()
         Employee_btr = Nothing

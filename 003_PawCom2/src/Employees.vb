@@ -63,8 +63,8 @@ Public Class Employees
 	End Function
 
 	''' <summary>
-	''' Zeroes the numeric fields of the current record. Strings, dates, flags and GUIDs are left as
-	''' they are. Always returns 0.
+	''' Clears the current record (BreakFileLock is the clear), then writes 0 into its numeric
+	''' fields. Always returns 0.
 	''' </summary>
 	Public Function ClearRecord() As Short
 
@@ -3259,6 +3259,24 @@ Public Class Employees
 			ofsExtraSpecial1 = 9227
 			ofsExtraSpecial2 = 9235
 			ofsEMail = -1
+		End If
+		' Only the version 26 layout places these; the older branches leave them unset, and at 0
+		' they would read and overwrite EmployeeID.
+		If (m_FileVersion < 26) Then
+			ofsSpecialAllowance3 = -1
+			ofsSpecialAllowance4 = -1
+			ofsSpecialAllowance5 = -1
+			ofsExtraSpecial3 = -1
+			ofsExtraSpecial4 = -1
+			ofsExtraSpecial5 = -1
+			ofsStateDependents = -1
+			ofsLocalDependents = -1
+			ofsFedUseHigherWH = -1
+			ofsFedDependentAmt = -1
+			ofsFedOtherIncomeAmt = -1
+			ofsFedDeductionAmt = -1
+			ofsBasedOnTaxDate = -1
+			ofsSyncSageHR = -1
 		End If
 		If (m_FileVersion < 17) Then
 			ofsNickname = -1

@@ -106,13 +106,10 @@ Friend NotInheritable Class ItemPickerForm
         ret = tm.btGetFirst(0, 0)
         ''''''''''''
 
-        ''''''
-        '' Set the number of records in lve
-        ItemListView.VirtualListSize = tm.NumberOfRecords
         SearchLabel.Text = String.Empty
         ''''''
         '' GET THE FIRST RECORD FROM THE DATABASE
-        nRecs = ItemListView.VirtualListSize
+        nRecs = tm.NumberOfRecords
         ' With zero records this gives an empty array, and the search loop does not run.
         ReDim m_items(nRecs - 1)
 
@@ -137,6 +134,9 @@ Friend NotInheritable Class ItemPickerForm
                 Err.Raise(vbObjectError + 1, "frmFindLineItems", "Error: " & ex.Message)
             End Try
         Next
+        ''''''
+        '' Set the number of records in lve, once the rows are there to show
+        ItemListView.VirtualListSize = nRecs
         ' All rows are now held in m_items, and the data file is not read again while the form is
         ' open.
         tm.btClose()

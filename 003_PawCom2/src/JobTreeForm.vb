@@ -186,6 +186,7 @@ Partial Friend Class JobTreeForm
         btrv_Job_Data.Initialize(btrv_Job.ThreadIndex)
         btrv_Phase_Data.Initialize(btrv_Phase.ThreadIndex)
         btrv_CostID_Data.Initialize(btrv_CostID.ThreadIndex)
+        btrv_Customer_Data.Initialize(btrv_Customer.ThreadIndex)
 
         HomeStatus = btrv_Job.btStepFirst(0)
         Int_Level1 = 0

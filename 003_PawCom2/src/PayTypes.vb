@@ -97,12 +97,12 @@ Imports System
     Public Property Name() As String
         Get
             ' READ
-            Name = GetString(mbNumber, moPayType, 17)
+            Name = GetString(mbNumber, moPayType, 16)
         End Get
         Set(ByVal Value As String)
 
             ' WRITE
-            PutString(mbNumber, moPayType, Value, 17)
+            PutString(mbNumber, moPayType, Value, 16)
         End Set
     End Property
     Public Property AccountRecordNumber() As Int32

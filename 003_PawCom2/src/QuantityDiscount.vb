@@ -206,14 +206,14 @@ Public Class QuantityDiscount
             Dim intMyIndex As Short
             intMyIndex = Globals.GetIndex(1, 10, Index)
 
-            Return Globals.pbGetBoolean(Me.pbNumber, vpFR_MinQuantity + (intMyIndex - 1))
+            Return Globals.pbGetBoolean(Me.pbNumber, hMainDimension + (intMyIndex - 1))
 
         End Get
         Set(ByVal PriceLevelSelected As Boolean)
             Dim intMyIndex As Short
             intMyIndex = Globals.GetIndex(1, 10, Index)
 
-            Call Globals.pbPutBoolean(Me.pbNumber, vpFR_MinQuantity + (intMyIndex - 1), PriceLevelSelected)
+            Call Globals.pbPutBoolean(Me.pbNumber, hMainDimension + (intMyIndex - 1), PriceLevelSelected)
 
         End Set
     End Property

@@ -377,7 +377,7 @@ Public Class ReceiptTag
             ElseIf (dVersionNumber >= 14) Then
                 vpRT_GUID = 30
                 vpRT_PercentSale = 46
-                vpRT_DateRecpt = 62
+                vpRT_DateRecpt = 58
                 vpRT_PostedSale = 62
                 vpRT_PostedRecpt = 63
                 vpRT_NumDistSale = 64

@@ -219,8 +219,9 @@ Public Class RecurringTransaction
         piRecurrence = 20
         piNextDate = 22
         piOccurrences = 26
-        ' Reference is 21 long from version 15 on and 22 before it. The Reference get and set both
-        ' pass piSizeOfAB, so the length always follows the chosen layout.
+        ' Reference is 22 long from version 15 on and 21 before it (28 + 22 = 50 and 28 + 21 = 49,
+        ' where JournalType starts). The Reference get and set both pass piSizeOfAB, so the
+        ' length always follows the chosen layout.
         psReference = 28
         ' The test uses >=, so version 15.0 itself takes the newer layout.
         If dblMWBACKVer >= 15 Then
@@ -235,7 +236,7 @@ Public Class RecurringTransaction
             piDiscDays = 62
             piDueDays = 64
             piLastUpdateCounter = 66
-            piSizeOfAB = 21
+            piSizeOfAB = 22
         Else
             piJournalType = 49
             piJournalTypeEx = 53
@@ -246,7 +247,7 @@ Public Class RecurringTransaction
             piDiscDays = 61
             piDueDays = 63
             piLastUpdateCounter = 65
-            piSizeOfAB = 22
+            piSizeOfAB = 21
         End If
     End Sub
 

@@ -19,11 +19,12 @@ Module StatusFileParser
             reader.Close()
         Catch
             description = StringResolver.GetString(1733376030) : version = 0
+            Exit Sub
         End Try
         If line Is Nothing Then line = String.Empty
         If line.StartsWith(StringResolver.GetString(1733381842)) Then line = line.Substring(1)
         value = Val(line)
-        ' An empty or unreadable file leaves the line empty, so Val gives 0 and version -4; 8.0
+        ' An empty file leaves the line empty, so Val gives 0 and version -4; 8.0
         ' gives 4.0.
         If value < 8.6 Then
             version = (value - 4) : description = StringResolver.GetString(1733376110) 'BC

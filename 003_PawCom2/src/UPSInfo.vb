@@ -246,10 +246,10 @@ End Function
 #Region "Company City"
     Public Property CompanyCity() As String
         Get
-            Return(PB_GetAString(pb,CoCity,36))
+            Return(PB_GetAString(pb,CoCity,31))
             End Get
     Set(value As String)
-        Call PB_SetAString(pb,CoCity,value,36)
+        Call PB_SetAString(pb,CoCity,value,31)
     End Set
     End Property
 #End Region ' of Company City
@@ -257,10 +257,10 @@ End Function
 #Region "Company Country"
     Public Property CompanyCountry() As String
         Get
-            Return(PB_GetAString(pb,CoCtry,36))
+            Return(PB_GetAString(pb,CoCtry,4))
             End Get
     Set(value As String)
-        Call PB_SetAString(pb,CoCtry,value,36)
+        Call PB_SetAString(pb,CoCtry,value,4)
     End Set
     End Property
 #End Region ' of Company Country
@@ -268,10 +268,10 @@ End Function
 #Region "Company Email"
     Public Property CompanyEmail() As String
         Get
-            Return(PB_GetAString(pb,CoEmail,36))
+            Return(PB_GetAString(pb,CoEmail,51))
             End Get
     Set(value As String)
-        Call PB_SetAString(pb,CoEmail,value,36)
+        Call PB_SetAString(pb,CoEmail,value,51)
     End Set
     End Property
 #End Region ' of Company Email
@@ -279,10 +279,10 @@ End Function
 #Region "Company Fax Number"
     Public Property CompanyFaxNumber() As String
         Get
-            Return(PB_GetAString(pb,CoFax,36))
+            Return(PB_GetAString(pb,CoFax,21))
             End Get
     Set(value As String)
-        Call PB_SetAString(pb,CoFax,value,36)
+        Call PB_SetAString(pb,CoFax,value,21)
     End Set
     End Property
 #End Region ' of Company Fax Number
@@ -301,10 +301,10 @@ End Function
 #Region "Company Phone Number"
     Public Property CompanyPhoneNumber() As String
         Get
-            Return(PB_GetAString(pb,CoPhone,36))
+            Return(PB_GetAString(pb,CoPhone,21))
             End Get
     Set(value As String)
-        Call PB_SetAString(pb,CoPhone,value,36)
+        Call PB_SetAString(pb,CoPhone,value,21)
     End Set
     End Property
 #End Region ' of Company Phone Number
@@ -312,10 +312,10 @@ End Function
 #Region "Company State"
     Public Property CompanyState() As String
         Get
-            Return(PB_GetAString(pb,CoState,36))
+            Return(PB_GetAString(pb,CoState,6))
             End Get
     Set(value As String)
-        Call PB_SetAString(pb,CoState,value,36)
+        Call PB_SetAString(pb,CoState,value,6)
     End Set
     End Property
 #End Region ' of Company State
@@ -323,10 +323,10 @@ End Function
 #Region "Company ZIP Code"
     Public Property CompanyZIP() As String
         Get
-            Return(PB_GetAString(pb,CoZIP,36))
+            Return(PB_GetAString(pb,CoZIP,11))
             End Get
     Set(value As String)
-        Call PB_SetAString(pb,CoZIP,value,36)
+        Call PB_SetAString(pb,CoZIP,value,11)
     End Set
     End Property
 #End Region ' of Company ZIP Code

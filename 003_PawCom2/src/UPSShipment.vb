@@ -901,19 +901,19 @@ Public Class UPSShipment
     Dim _ShipToState As Int16
     Public Property ShipToState As String
         Get
-            Return PBReadString(dbNumber, _ShipToState, 21)
+            Return PBReadString(dbNumber, _ShipToState, 6)
         End Get
         Set(value As String)
-            PBWriteString(dbNumber, _ShipToState, value, 21)
+            PBWriteString(dbNumber, _ShipToState, value, 6)
         End Set
     End Property
     Dim _ShipToZIP As Int16
     Public Property ShipToZIP As String
         Get
-            Return PBReadString(dbNumber, _ShipToZIP, 21)
+            Return PBReadString(dbNumber, _ShipToZIP, 11)
         End Get
         Set(value As String)
-            PBWriteString(dbNumber, _ShipToZIP, value, 21)
+            PBWriteString(dbNumber, _ShipToZIP, value, 11)
         End Set
     End Property
 #End Region

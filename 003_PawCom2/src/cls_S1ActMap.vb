@@ -51,8 +51,8 @@ Public Class cls_S1ActMap
                 '------------------------------------------------------------------------------------------------------------
                 'NOTE: Both 50 accounts and Sage 1 map to the same type bytes and offsets. Make sure they are different
                 pm_S1BKAcctOffset = 0
-                ' Layout: record number at 0, then 17-character IDs at 4 and 20, so the IDs start
-                ' 16 bytes apart.
+                ' Layout: record number at 0, then the IDs at 4 (16 bytes, up to the next) and 20
+                ' (17 bytes, the last field).
                 pm_S1AcctOffset = 4  'Name = 20 : Everything else = 4
                 pm_UnknownAct = 20
             ' Older versions get -1 offsets, which the properties still pass to the Globals
@@ -81,10 +81,10 @@ Public Class cls_S1ActMap
     Public Property SageOneAcntID() As String
         '-----------------------------------------------------------------------------------
         Get
-            Return Globals.V2_SeqAccount(pm_BackByteTP, pm_S1AcctOffset, 17)
+            Return Globals.V2_SeqAccount(pm_BackByteTP, pm_S1AcctOffset, 16)
         End Get
         Set(value As String)
-            Globals.V2_SetSeqAccount(pm_BackByteTP, pm_S1AcctOffset, value, 17)
+            Globals.V2_SetSeqAccount(pm_BackByteTP, pm_S1AcctOffset, value, 16)
         End Set
     End Property
 

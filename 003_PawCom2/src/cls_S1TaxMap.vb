@@ -51,8 +51,7 @@
                 '------------------------------------------------------------------------------------------------------------
                 'NOTE: Both 50 accounts and Sage 1 map to the same type bytes and offsets. Make sure they are different
                 pm_S1BKTaxIDOffset = 0
-                ' Layout: record number at 0, 17-character IDs at 4 and 20 (16 bytes apart), then
-                ' the boolean flag at 36.
+                ' Layout: record number at 0, 16-byte IDs at 4 and 20, then the boolean flag at 36.
                 pm_S1TaxIDOffset = 4  'Name = 20 : Everything else = 4
                 pm_S50TaxCodeOffset = 20
                 pm_UnknownAct = 36
@@ -82,10 +81,10 @@
     Public Property SageOneTaxID() As String
         '-----------------------------------------------------------------------------------
         Get
-            Return Globals.V2_SeqAccount(pm_BackByteTP, pm_S1TaxIDOffset, 17)
+            Return Globals.V2_SeqAccount(pm_BackByteTP, pm_S1TaxIDOffset, 16)
         End Get
         Set(value As String)
-            Globals.V2_SetSeqAccount(pm_BackByteTP, pm_S1TaxIDOffset, value, 17)
+            Globals.V2_SetSeqAccount(pm_BackByteTP, pm_S1TaxIDOffset, value, 16)
         End Set
     End Property
 
@@ -95,10 +94,10 @@
     Public Property SalesTaxID() As String
         '-----------------------------------------------------------------------------------
         Get
-            Return Globals.V2_SeqAccount(pm_BackByteTP, pm_S50TaxCodeOffset, 17)
+            Return Globals.V2_SeqAccount(pm_BackByteTP, pm_S50TaxCodeOffset, 16)
         End Get
         Set(value As String)
-            Globals.V2_SetSeqAccount(pm_BackByteTP, pm_S50TaxCodeOffset, value, 17)
+            Globals.V2_SetSeqAccount(pm_BackByteTP, pm_S50TaxCodeOffset, value, 16)
         End Set
     End Property
 

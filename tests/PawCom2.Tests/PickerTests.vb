@@ -1,0 +1,222 @@
+Imports System.Linq
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports PawCom2
+
+''' <summary>
+''' A company made by the accounting program's stand-in and registered for the company picker
+''' (registry and UserData.ini), with three records in each file the pickers list.
+''' </summary>
+Public NotInheritable Class PickerCompany
+    Implements IDisposable
+
+    Public ReadOnly Folder As String = NewFolder()
+    Public ReadOnly Name As String = "Picker " & Guid.NewGuid.ToString("N").Substring(0, 8)
+    Private ReadOnly homeDrive As String = Environment.GetEnvironmentVariable("HOMEDRIVE")
+    Private ReadOnly home As String = NewFolder()
+    Private ReadOnly Names() As String = {"Alpha", "Beta", "Gamma"}
+
+    Public Sub New()
+        Environment.SetEnvironmentVariable("HOMEDRIVE", home)
+        AccountingProgram.Company.Create(Folder)
+        AccountingProgram.Company.Register(Folder, Name)
+        Licensed(Sub()
+                     Fill("COMPANY.DAT", New CompanyInformation, "CompanyName", {Name})
+                     Fill("CHART.DAT", New Chart, "AccountID", {"1010", "1020", "1030"}, "AccountDescription", Names)
+                     Fill("CUSTOMER.DAT", New Customers, "CustomerID", {"C1", "C2", "C3"}, "Index", {1, 2, 3}, "CustomerBillToName", Names)
+                     Fill("EMPLOYEE.DAT", New Employees, "EmployeeID", {"E1", "E2", "E3"}, "EmployeeName", Names, "SalesRep", {False, True, True})
+                     Fill("LINEITEM.DAT", New LineItems, "ItemID", {"I1", "I2", "I3"}, "ItemDescription", Names)
+                     Fill("VENDOR.DAT", New Vendors, "VendorID", {"V1", "V2", "V3"}, "VendorName", Names)
+                     Fill("TAXCODE.DAT", New TaxCodeRecord, "SalesTaxCode", {"T1", "T2", "T3"}, "Description", Names)
+                     Fill("JOBS.DAT", New JobData, "JobID", {"J1", "J2", "J3"}, "Index", {1, 2, 3}, "CustomerIndex", {1, 2, 3}, "UsePhases", {True, True, True})
+                     Fill("PHASE.DAT", New Phase, "PhaseID", {"P1", "P2", "P3"}, "Index", {1, 2, 3}, "UseCostCodes", {True, True, True})
+                     Fill("COSTCODE.DAT", New Cost, "CostID", {"K1", "K2", "K3"}, "Index", {1, 2, 3})
+                 End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Inserts one record for each value of the first field through the record class. Fields
+    ''' are pairs of a property name and its values, one a record.
+    ''' </summary>
+    Private Sub Fill(ByVal File As String, ByVal Record As Object, ByVal ParamArray Fields() As Object)
+        Dim b As New Btrieve
+        Assert.Equal(0S, b.btOpen(Folder & "\" & File, 0))
+        Record.Initialize(b.ThreadIndex)
+        For i As Integer = 0 To Fields(1).Length - 1
+            Record.ClearRecord()
+            For f As Integer = 0 To Fields.Length - 1 Step 2
+                CallByName(Record, Fields(f), CallType.Let, Fields(f + 1)(i))
+            Next
+            Assert.Equal(0S, b.btInsert(0))
+        Next
+        b.btClose()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Environment.SetEnvironmentVariable("HOMEDRIVE", homeDrive)
+        ' The registry entry stays; without its folder no picker lists it.
+        Directory.Delete(Folder, True)
+        Directory.Delete(home, True)
+    End Sub
+
+End Class
+
+''' <summary>
+''' Each Select* class as a caller uses it: the dialog opens on the company folder (passed with a
+''' trailing separator), the test picks in it, and the wrapper hands back the pick.
+''' </summary>
+Public Class PickerTests
+    Implements IClassFixture(Of PickerCompany)
+
+    Private ReadOnly company As PickerCompany
+    Private ReadOnly folder As String
+
+    Public Sub New(ByVal Fixture As PickerCompany)
+        company = Fixture
+        folder = Fixture.Folder & "\"
+    End Sub
+
+    ''' <summary>
+    ''' Runs Show; as soon as the dialog of type T is up, Act works it. Returns what Show returns.
+    ''' </summary>
+    Private Shared Function Drive(Of T As Form)(ByVal Show As Func(Of Boolean), ByVal Act As Action(Of T)) As Boolean
+        Dim failure As Exception = Nothing
+        Using timer As New Timer With {.Interval = 50}
+            AddHandler timer.Tick, Sub()
+                                       Dim dialog As T = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(f) f.Visible)
+                                       If dialog Is Nothing Then Return
+                                       timer.Stop()
+                                       Try
+                                           Act(dialog)
+                                       Catch ex As Exception
+                                           failure = ex
+                                           dialog.Close()
+                                       End Try
+                                   End Sub
+            timer.Start()
+            Dim result As Boolean = Show()
+            If failure IsNot Nothing Then Throw New Exception("In the dialog", failure)
+            Return result
+        End Using
+    End Function
+
+    Private Shared Sub Choose(ByVal List As ListView, ByVal Row As Integer, ByVal Accept As Button)
+        List.Items(Row).Selected = True
+        Accept.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub ListPickersHandBackTheSecondRowAndFalseOnCancel()
+        Licensed(Sub()
+                     Using p As New SelectAccount
+                         Assert.True(Drive(Of AccountPickerForm)(Function() p.ShowDialog(folder), Sub(f) Choose(f.lstAccounts, 1, f.btnSelect)))
+                         Assert.Equal("1020", p.AccountID)
+                         Assert.False(Drive(Of AccountPickerForm)(Function() p.ShowDialog(folder), Sub(f) f.btnCancel.PerformClick()))
+                     End Using
+                     Using p As New SelectCustomer
+                         Assert.True(Drive(Of CustomerSearchForm)(Function() p.ShowDialog(folder), Sub(f) Choose(f.lstCustomers, 1, f.btnSelect)))
+                         Assert.Equal("C2", p.CustomerID)
+                         Assert.False(Drive(Of CustomerSearchForm)(Function() p.ShowDialog(folder), Sub(f) f.btnCancel.PerformClick()))
+                     End Using
+                     Using p As New SelectEmployee
+                         Assert.True(Drive(Of EmployeeLookupForm)(Function() p.ShowDialog(folder), Sub(f) Choose(f.EmployeeList, 1, f.OkButton)))
+                         Assert.Equal("E2", p.EmployeeID)
+                         Assert.False(Drive(Of EmployeeLookupForm)(Function() p.ShowDialog(folder), Sub(f) f.CancelButton.PerformClick()))
+                     End Using
+                     Using p As New SelectLineItem
+                         Assert.True(Drive(Of ItemPickerForm)(Function() p.ShowDialog(folder), Sub(f) Choose(f.ItemListView, 1, f.OkButton)))
+                         Assert.Equal("I2", p.ItemID)
+                         Assert.False(Drive(Of ItemPickerForm)(Function() p.ShowDialog(folder), Sub(f) f.CancelButton.PerformClick()))
+                     End Using
+                     Using p As New SelectVendor
+                         Assert.True(Drive(Of VendorDialog)(Function() p.ShowDialog(folder), Sub(f) Choose(f.ItemListView, 1, f.OkButton)))
+                         Assert.Equal("V2", p.VendorID)
+                         Assert.False(Drive(Of VendorDialog)(Function() p.ShowDialog(folder), Sub(f) f.CancelButton.PerformClick()))
+                     End Using
+                     ' Only E2 and E3 are sales reps.
+                     Using p As New SelectSalesRep
+                         Assert.True(Drive(Of SalesRepDialog)(Function() p.ShowDialog(folder), Sub(f) Choose(f.ItemListView, 1, f.OkButton)))
+                         Assert.Equal("E3", p.EmployeeID)
+                         Assert.False(Drive(Of SalesRepDialog)(Function() p.ShowDialog(folder), Sub(f) f.CancelButton.PerformClick()))
+                     End Using
+                     Using p As New SelectSalesTaxCode
+                         Assert.True(Drive(Of SalesTaxCodeDialog)(Function() p.ShowDialog(folder), Sub(f) Choose(f.ItemListView, 1, f.OkButton)))
+                         Assert.Equal("T2", p.SalesTaxCode)
+                         Assert.False(Drive(Of SalesTaxCodeDialog)(Function() p.ShowDialog(folder), Sub(f) f.CancelButton.PerformClick()))
+                     End Using
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SelectJobHandsBackJobPhaseAndCostAndShowsTheJobsCustomer()
+        Licensed(Sub()
+                     Using p As New SelectJob
+                         Dim jobText As String = Nothing
+                         Assert.True(Drive(Of JobTreeForm)(Function() p.ShowDialog(folder),
+                                                            Sub(f)
+                                                                jobText = f.TreeView_JobData.Nodes(1).Text
+                                                                f.TreeView_JobData.SelectedNode = f.TreeView_JobData.Nodes(1).Nodes(0).Nodes(2)
+                                                                f.mwbtner_OKAY.PerformClick()
+                                                            End Sub))
+                         Assert.Equal({2, 1, 3}, {p.JobIndex, p.Phaseindex, p.CostIndex})
+                         Assert.EndsWith("C2", jobText)
+                         Assert.False(Drive(Of JobTreeForm)(Function() p.ShowDialog(folder), Sub(f) f.mwbtner_Cancel.PerformClick()))
+                     End Using
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FindMovesToTheTypedEntry()
+        Licensed(Sub()
+                     Using p As New SelectLineItem
+                         Assert.True(Drive(Of ItemPickerForm)(Function() p.ShowDialog(folder),
+                                                               Sub(f)
+                                                                   Drive(Of frmFind)(Function()
+                                                                                         f.FindButton.PerformClick()
+                                                                                         Return True
+                                                                                     End Function,
+                                                                                     Sub(find)
+                                                                                         find.TxtSearch.Text = "gam"
+                                                                                         find.CmdOK.PerformClick()
+                                                                                     End Sub)
+                                                                   f.OkButton.PerformClick()
+                                                               End Sub))
+                         Assert.Equal("I3", p.ItemID)
+                     End Using
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SelectCompanyListsTheCompanyFromTheRegistryAndUserDataIni()
+        Licensed(Sub()
+                     Using p As New SelectCompany
+                         Dim found As Integer
+                         Drive(Of frmSelectCompany)(Function() p.ShowDialog() = 1,
+                                                    Sub(f)
+                                                        Dim rows = f.CompanyList.Items.Cast(Of ListViewItem).Where(Function(r) r.SubItems(1).Text = company.Folder).ToList
+                                                        found = rows.Count
+                                                        ' Registry rows come first, the UserData.ini rows last.
+                                                        rows(1).Selected = True
+                                                        f.b_Search.PerformClick()
+                                                    End Sub)
+                         Assert.Equal(2, found)
+                         Assert.Equal(company.Folder, p.CompanyPath)
+                         Assert.Equal(company.Name, p.CompanyName)
+                     End Using
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SelectDateHandsBackThePickedDate()
+        Using p As New SelectDate
+            p.SelectedDate = #3/15/2024#
+            Assert.True(Drive(Of DateSelectorForm)(AddressOf p.ShowDialog,
+                                                   Sub(f)
+                                                       f.CalendarMonth1.SetDate(#3/20/2024#)
+                                                       GetType(MonthCalendar).GetMethod("OnDateSelected", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.CalendarMonth1, {New DateRangeEventArgs(#3/20/2024#, #3/20/2024#)})
+                                                   End Sub))
+            Assert.Equal(#3/20/2024#, p.SelectedDate)
+        End Using
+    End Sub
+
+End Class
