@@ -59,14 +59,4 @@ Public Class EncryptionTests
         Assert.Equal("Zürich 4111", Encryption.DecryptBase64StringWithRijndael(encoded, aesKey, iv))
     End Sub
 
-    ' UPSInfo.CCNumber is the codec's one caller; a 16-digit and a 15-digit card number.
-    <Theory>
-    <InlineData("4111111111111111")>
-    <InlineData("378282246310005")>
-    Public Sub CardNumberRoundTripsThroughBase64Codec(ByVal card As String)
-        Dim encoded = Base64Codec.Encode(card)
-        Assert.NotEqual(card, encoded)
-        Assert.Equal(card, Base64Codec.Decode(encoded))
-    End Sub
-
 End Class

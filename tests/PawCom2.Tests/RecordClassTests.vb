@@ -404,6 +404,15 @@ Public Class RecordClassTests
                       Assert.Equal(New Object() {"Acme Tools", "Springfield", "IL", "62701-1234", "USA", "shipping@acme.example", "217-555-0100", "217-555-0101", "12-3456789", guid, "A1B2C3", True, 9S, 1S, 14, 5},
                                    New Object() {u.CompanyName, u.CompanyCity, u.CompanyState, u.CompanyZIP, u.CompanyCountry, u.CompanyEmail, u.CompanyPhoneNumber, u.CompanyFaxNumber, u.FEIN, u.GUID, u.AccountNumber, u.UseBillingAddress, u.ReadyHour, u.CloseAMPM, u.EmployeeRecNum, u.LastUpdateCounter})
                   End Sub)
+        ' Data version 17 still keeps the card number, encoded through Base64Codec.
+        RoundTrip(1000, Sub(n)
+                            Dim u As New UPSInfo : u.Initialize(n) : u.ClearRecord()
+                            u.CCNumber = "378282246310005"
+                        End Sub,
+                  Sub(n)
+                      Dim u As New UPSInfo : u.Initialize(n)
+                      Assert.Equal("378282246310005", u.CCNumber)
+                  End Sub, "20.0")
         RoundTrip(9000,
                   Sub(n)
                       Dim s As New UPSShipment : s.Initialize(n) : s.ClearRecord()
