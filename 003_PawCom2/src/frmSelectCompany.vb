@@ -8,11 +8,12 @@ Friend NotInheritable Class frmSelectCompany
     Private m_iniPath As String = String.Empty
 
     ''' <summary>
-    ''' The company folder: the one to preselect going in, the chosen one coming out.
+    ''' The company folder: the one to preselect going in, the chosen one coming out, without the
+    ''' separator the wrapper adds (empty when none was chosen).
     ''' </summary>
     Public Property Path() As String
         Get
-            Return blt
+            Return blt.TrimEnd(COMPANY_PATH_VALUE_NAME(0), COMPANY_PATH_VALUE_NAME_DB(0))
         End Get
         Set(ByVal Value As String)
             blt = Value
