@@ -1,4 +1,3 @@
-Imports System.Runtime.InteropServices
 Imports PawCom2
 
 ''' <summary>
@@ -8,31 +7,13 @@ Imports PawCom2
 ''' </summary>
 Public Class RecordClassTests
 
-    Private Shared ReadOnly PageSizes As Integer() = {512, 1024, 2048, 4096, 8192, 16384}
-
     ''' <summary>
     ''' A data file of one record layout in a new company folder: one key, a 4-byte integer at 0 with
-    ''' duplicates, on the smallest page that holds the record.
+    ''' duplicates.
     ''' </summary>
     Private Shared Function NewDataFile(ByVal RecordLength As Integer, ByVal VersionText As String) As String
         Dim name As String = Path.Combine(NewFolder(VersionText), "RECORDS.DAT")
-        Dim spec(31) As Byte
-        BitConverter.GetBytes(CUShort(RecordLength)).CopyTo(spec, 0)
-        BitConverter.GetBytes(CShort(PageSizes.First(Function(p) p >= RecordLength + 6))).CopyTo(spec, 2)
-        spec(4) = 1
-        BitConverter.GetBytes(1S).CopyTo(spec, 16)          ' position 1 (offset 0)
-        BitConverter.GetBytes(4S).CopyTo(spec, 18)          ' length
-        BitConverter.GetBytes(&H103S).CopyTo(spec, 20)      ' duplicates, modifiable, extended type
-        spec(26) = 1                                        ' integer
-        Dim data As IntPtr = Marshal.AllocHGlobal(spec.Length)
-        Try
-            Marshal.Copy(spec, 0, data, spec.Length)
-            Dim key(254) As Byte
-            Text.Encoding.ASCII.GetBytes(name).CopyTo(key, 0)
-            Assert.Equal(0S, BtrieveEngine.Engine.BtrCall(14, New Byte(127) {}, data, spec.Length, key, 255, 0))
-        Finally
-            Marshal.FreeHGlobal(data)
-        End Try
+        Assert.Equal(0S, CreateFile(name, CShort(RecordLength), New Short() {0, 0, 4, 3, 1}))
         Return name
     End Function
 

@@ -26,7 +26,8 @@ Friend Module TestFiles
         Dim spec(16 + 16 * Segments.Length - 1) As Byte
         Dim keys As New HashSet(Of Short)
         BitConverter.GetBytes(RecordLength).CopyTo(spec, 0)
-        BitConverter.GetBytes(CShort(4096)).CopyTo(spec, 2)
+        ' The smallest page that holds the record.
+        BitConverter.GetBytes(CShort({512, 1024, 2048, 4096, 8192, 16384}.First(Function(p) p >= RecordLength + 6))).CopyTo(spec, 2)
         For i As Integer = 0 To Segments.Length - 1
             Dim s As Short() = Segments(i)
             keys.Add(s(0))
