@@ -52,6 +52,7 @@ Partial Friend Module Globals
 
     Friend Const DataBufferSize As Integer = 33000
     Private Const MaximumSlots As Integer = 1024
+    Private ReadOnly SlotLock As New Object
 
     Friend FileStates(-1) As FileState
     Friend LastStatus As Short
@@ -76,7 +77,7 @@ Partial Friend Module Globals
     ''' grows as needed; -1 when every slot is taken.
     ''' </summary>
     Friend Function AllocateThreadIndex() As Short
-        SyncLock FileStates.SyncRoot
+        SyncLock SlotLock
             For i As Integer = 0 To FileStates.Length - 1
                 If Not FileStates(i).IsOpen AndAlso Not FileStates(i).Allocated Then
                     FileStates(i).Allocated = True
