@@ -36,8 +36,8 @@ Module AvalaraOperations
 
         gblStatusText = "Compute Taxes:"
 
-        ' Unlike CommitTaxes, only non-Nothing models are added here, so this list is not
-        ' index-aligned with gblTransactions.
+        ' As in CommitTaxes, one model (or Nothing) is added per kept document, so this list
+        ' stays index-aligned with gblTransactions and the rows shown from it.
         AvataxTransactions.Clear()
 
         ' I want to save the updated Sage50 transactions here, so that I don't try to operate on them twice.
@@ -307,9 +307,7 @@ Module AvalaraOperations
                 End If
 
                 ' Now update the Sage50 transaction object in my list.
-                If TransactionModel IsNot Nothing Then
-                    AvataxTransactions.Add(TransactionModel)
-                End If
+                AvataxTransactions.Add(TransactionModel)
                 ' Every document not marked Removed is kept, whether it succeeded or failed.
                 ' Removed documents drop out when the list is replaced below.
                 SavedTransactions.Add(SageTransaction)

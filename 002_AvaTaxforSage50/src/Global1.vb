@@ -133,7 +133,7 @@ Module Global1
     End Structure
 
     Structure TaxCode
-        Dim Code As String
+        Dim TaxCode As String
         Dim Description As String
     End Structure
 

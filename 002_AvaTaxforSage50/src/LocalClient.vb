@@ -224,7 +224,7 @@ Public Class LocalClient
         End If
     End Function
 
-    Public Function GetTransactionById(id As Long, include As String) As TransactionModel
+    Public Function GetTransactionById(id As Long, Optional include As String = Nothing) As TransactionModel
         ' This instance is replaced on success and discarded on failure, where Nothing is returned
         ' instead.
         Dim myTM As New TransactionModel

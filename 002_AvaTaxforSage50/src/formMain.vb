@@ -39,7 +39,7 @@ Public Class formMain
     End Sub
 
     <STAThread()> _
-    Private Shared Sub Main()
+    Friend Shared Sub Main()
 
         Application.Run(New formMain())
 
@@ -285,7 +285,7 @@ Public Class formMain
         End If
         If gblAutoUpdate And Not fsw.EnableRaisingEvents Then
             fswPath(gblSage50CompanyPath)
-        ElseIf fsw.EnableRaisingEvents Then
+        ElseIf Not gblAutoUpdate Then
             fsw.EnableRaisingEvents = False
         End If
 
@@ -317,10 +317,51 @@ Public Class formMain
 
     End Sub
 
+    ''' <summary>
+    ''' Watches the company's data folder; a change there runs fsw_Changed on this window's thread.
+    ''' </summary>
     Friend Sub fswPath(ByVal Path As String)
+        If Not IO.Directory.Exists(Path) Then Exit Sub
+        fsw.Path = Path
+        fsw.NotifyFilter = IO.NotifyFilters.LastWrite
+        fsw.SynchronizingObject = Me
+        fsw.EnableRaisingEvents = True
     End Sub
 
+    ''' <summary>
+    ''' When the journal was written after gblSage50LastTimestamp, the documents of the default
+    ''' date range that are new or changed have their taxes computed, and the time is stored as the
+    ''' company's new timestamp. The list shows them when ShowAutoUpdateResults is set; otherwise
+    ''' the list keeps what it showed. While another window is open the change waits for the next.
+    ''' </summary>
     Private Sub fsw_Changed(sender As Object, e As IO.FileSystemEventArgs) Handles fsw.Changed
+        If Application.OpenForms.Count > 1 OrElse Not e.Name.ToUpper.StartsWith("JRNL") OrElse IO.File.GetLastWriteTime(e.FullPath) <= gblSage50LastTimestamp Then Exit Sub
+        fsw.EnableRaisingEvents = False
+
+        Dim StartDate, EndDate As Date
+        GetDateRange(StartDate, EndDate)
+        Dim Listed As List(Of Transaction) = gblTransactions
+        Dim Changed As List(Of Transaction) = frmSelectTransaction.ReadTransactions(StartDate, EndDate, "All")
+        If Changed IsNot Nothing Then
+            gblTransactions = Changed.FindAll(Function(t) t.MyStatus = "New" Or t.MyStatus = "Changed" Or t.MyStatus = "Unposted" Or t.MyStatus = "Calculate only")
+            Dim Computed As New List(Of TransactionModel)
+            Dim Result As String = ComputeTaxes(Computed)
+            ' Taken after the tax is written, so that writing it counts as no change.
+            gblSage50LastTimestamp = Now
+            gblCompanyLookup(gblCompanySelectedIndex).LastTimestamp = gblSage50LastTimestamp
+            UpdateXmlGeneralData()
+            If gblShowAutoUpdateResults = CStr(True) AndAlso gblTransactions.Count > 0 Then
+                AvataxTransactions = Computed
+                SetTransactionState(True)
+                DisplayTransactions()
+                lblStatus.Text = "Auto update: " & Result
+                Processed = True
+                lblDoubleClick.Visible = True
+            Else
+                gblTransactions = Listed
+            End If
+        End If
+        fsw.EnableRaisingEvents = True
     End Sub
 
     Private Sub lvTransactions_ItemSelectionChanged(sender As Object, e As ListViewItemSelectionChangedEventArgs) Handles lvTransactions.ItemSelectionChanged

@@ -26,6 +26,7 @@ Public Class frmSelectSage50Company
         Loading = True
         Me.Cursor = Cursors.WaitCursor
         mCancelled = False
+        gblSelectCompanyCancelled = False
 
         ' The saved position is applied only when FormLocation produced a non-zero offset.
         If mLeft <> 0 OrElse mTop <> 0 Then
@@ -83,8 +84,8 @@ Public Class frmSelectSage50Company
     End Sub
     Public ReadOnly Property Cancelled() As Boolean
         Get
-            ' This reads the shared gblSelectCompanyCancelled, which btnCancel_Click sets; nothing
-            ' in this form sets it back to False.
+            ' This reads the shared gblSelectCompanyCancelled, which btnCancel_Click sets and the
+            ' Load handler sets back to False.
             Cancelled = gblSelectCompanyCancelled
         End Get
     End Property

@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class frmShowSage50Companies
+Partial Class frmSelectPeachtreeDatabase
     Inherits System.Windows.Forms.Form
 
     'Form overrides dispose to clean up the component list.

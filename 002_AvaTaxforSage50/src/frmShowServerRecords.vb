@@ -29,7 +29,8 @@ Public Class frmShowServerRecords
         Try
             'get the selected item and return the index
             Dim index As Integer = lvTransactions.SelectedItems(0).Index
-            transaction = AvataxTransactions.Item(index) 'get the transaction that was clicked
+            ' Found by the ID column, as the rows may have been sorted (index 31 as in delete).
+            transaction = AvataxTransactions.Find(Function(t) t.id = CLng(lvTransactions.Items(index).SubItems(31).Text)) 'get the transaction that was clicked
 
             'now look for lines
             If IsNothing(transaction.lines) Then
@@ -58,7 +59,8 @@ Public Class frmShowServerRecords
         Try
             'get the selected item and return the index
             Dim index As Integer = lvTransactions.SelectedItems(0).Index
-            transaction = AvataxTransactions.Item(index) 'get the transaction that was clicked
+            ' Found by the ID column, as the rows may have been sorted (index 31 as in delete).
+            transaction = AvataxTransactions.Find(Function(t) t.id = CLng(lvTransactions.Items(index).SubItems(31).Text)) 'get the transaction that was clicked
 
             'now look for addresses
             If IsNothing(transaction.addresses) Then
@@ -132,7 +134,8 @@ Public Class frmShowServerRecords
         ' When the service returns no records, the books are not read and the list stays empty.
         If AvataxTransactions.Count > 0 Then
             AccountingTransactions = ASR.GetTransactions(StartDt, EnddT, "All")    'this set here is all Adjusted, Checks, Invoices, Payments, Purchase Orders, Sales Orders
-            lMax = AccountingTransactions.Count
+            ' Nothing when the journal cannot be read (it has said so): every record then stays unmatched.
+            If AccountingTransactions IsNot Nothing Then lMax = AccountingTransactions.Count
 
             For Each atxTransaction As TransactionModel In AvataxTransactions
                 Dim AddTransaction = True

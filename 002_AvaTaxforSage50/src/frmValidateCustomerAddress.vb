@@ -119,8 +119,8 @@ Public Class frmValidateCustomerAddress
             For AddressIndex = 0 To myCustomerAddresses.Count - 1
                 If AddressIndex = 0 Then
                     cbAddressType.Items.Add("Bill To")
-                    ' Setting SelectedIndex raises cbAddressType_SelectedIndexChanged, which loads
-                    ' address 0 again and clears the validated fields.
+                    ' Setting SelectedIndex raises cbAddressType_SelectedIndexChanged, which clears
+                    ' the validated fields and loads address 0 again.
                     cbAddressType.SelectedIndex = 0
                 Else
                     cbAddressType.Items.Add("Ship To " & AddressIndex)
@@ -152,8 +152,8 @@ Public Class frmValidateCustomerAddress
     End Sub
 
     Private Sub cbAddressType_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbAddressType.SelectedIndexChanged
-        LoadAddress(cbAddressType.SelectedIndex)
         ClearValidatedData()
+        LoadAddress(cbAddressType.SelectedIndex)
     End Sub
 
     Private Sub btnValidate_Click(sender As Object, e As EventArgs) Handles btnValidate.Click

@@ -110,8 +110,8 @@ Public Class frmValidateVendorAddress
                 ' the save handlers use.
                 If addressIndex = 0 Then
                     cbAddressType.Items.Add("Bill To")
-                    ' Setting SelectedIndex raises cbAddressType_SelectedIndexChanged, which loads
-                    ' address 0 again and clears the validated labels.
+                    ' Setting SelectedIndex raises cbAddressType_SelectedIndexChanged, which clears
+                    ' the validated labels and loads address 0 again.
                     cbAddressType.SelectedIndex = 0
                 Else
                     cbAddressType.Items.Add("Ship To " & addressIndex)
@@ -143,8 +143,8 @@ Public Class frmValidateVendorAddress
     End Sub
 
     Private Sub cbAddressType_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbAddressType.SelectedIndexChanged
-        LoadAddress(cbAddressType.SelectedIndex)
         ClearValidatedData()
+        LoadAddress(cbAddressType.SelectedIndex)
     End Sub
 
     Private Sub btnValidate_Click(sender As Object, e As EventArgs) Handles btnValidate.Click
