@@ -99,28 +99,28 @@ Public Class Chart
 
     Public Property Debit(ByVal Period As Short) As Double
         Get
-            Return GetRecordDouble(mlDBNumber, PeriodOffset(blDebitOffset, Period))
+            Return GetRecordDouble(mlDBNumber, PeriodOffset(blDebitOffset, Period, blAmountSize))
         End Get
         Set(ByVal Value As Double)
-            Call SetRecordDouble(mlDBNumber, PeriodOffset(blDebitOffset, Period), Value)
+            Call SetRecordDouble(mlDBNumber, PeriodOffset(blDebitOffset, Period, blAmountSize), Value)
         End Set
     End Property
 
     Public Property Credit(ByVal Period As Short) As Double
         Get
-            Return GetRecordDouble(mlDBNumber, PeriodOffset(blCreditOffset, Period))
+            Return GetRecordDouble(mlDBNumber, PeriodOffset(blCreditOffset, Period, blAmountSize))
         End Get
         Set(ByVal Value As Double)
-            Call SetRecordDouble(mlDBNumber, PeriodOffset(blCreditOffset, Period), Value)
+            Call SetRecordDouble(mlDBNumber, PeriodOffset(blCreditOffset, Period, blAmountSize), Value)
         End Set
     End Property
 
     Public Property Activity(ByVal Period As Short) As Double
         Get
-            Return GetRecordDouble(mlDBNumber, PeriodOffset(blActivityOffset, Period))
+            Return GetRecordDouble(mlDBNumber, PeriodOffset(blActivityOffset, Period, blAmountSize))
         End Get
         Set(ByVal Value As Double)
-            Call SetRecordDouble(mlDBNumber, PeriodOffset(blActivityOffset, Period), Value)
+            Call SetRecordDouble(mlDBNumber, PeriodOffset(blActivityOffset, Period, blAmountSize), Value)
         End Set
     End Property
 
@@ -149,17 +149,6 @@ Public Class Chart
             End Select
         End Get
     End Property
-
-    ''' <summary>
-    ''' Where a period's amount sits in a list of amounts for periods 1 to 41 that starts at
-    ''' ListOffset; -1 (reads 0, writes nothing) for any other period.
-    ''' </summary>
-    Private Function PeriodOffset(ByVal ListOffset As Short, ByVal Period As Short) As Integer
-        If Period < 1 OrElse Period > 41 Then
-            Return -1
-        End If
-        Return ListOffset + (Period - 1) * blAmountSize
-    End Function
 
     ''' <summary>
     ''' Fixed fields up to Inactive at 58, then 41 debits, 41 credits and 41 activities by period,

@@ -128,32 +128,21 @@ Public Class Customers
 
     Public Property Sales(ByVal Period As Short) As Double
         Get
-            Return GetRecordDouble(mlDBNumber, PeriodOffset(blSalesOffset, Period))
+            Return GetRecordDouble(mlDBNumber, PeriodOffset(blSalesOffset, Period, blAmountSize))
         End Get
         Set(ByVal Value As Double)
-            Call SetRecordDouble(mlDBNumber, PeriodOffset(blSalesOffset, Period), Value)
+            Call SetRecordDouble(mlDBNumber, PeriodOffset(blSalesOffset, Period, blAmountSize), Value)
         End Set
     End Property
 
     Public Property Receipts(ByVal Period As Short) As Double
         Get
-            Return GetRecordDouble(mlDBNumber, PeriodOffset(blReceiptsOffset, Period))
+            Return GetRecordDouble(mlDBNumber, PeriodOffset(blReceiptsOffset, Period, blAmountSize))
         End Get
         Set(ByVal Value As Double)
-            Call SetRecordDouble(mlDBNumber, PeriodOffset(blReceiptsOffset, Period), Value)
+            Call SetRecordDouble(mlDBNumber, PeriodOffset(blReceiptsOffset, Period, blAmountSize), Value)
         End Set
     End Property
-
-    ''' <summary>
-    ''' Where a period's amount sits in a list of amounts for periods 1 to 41 that starts at
-    ''' ListOffset; -1 (reads 0, writes nothing) for any other period.
-    ''' </summary>
-    Private Function PeriodOffset(ByVal ListOffset As Short, ByVal Period As Short) As Integer
-        If Period < 1 OrElse Period > 41 Then
-            Return -1
-        End If
-        Return ListOffset + (Period - 1) * blAmountSize
-    End Function
 
     ''' <summary>
     ''' Fixed fields up to Inactive at 107, then the amounts, each as wide as the version's amounts:

@@ -60,32 +60,21 @@ Public Class GeneralData
 
     Public Property PeriodStartDate(ByVal Period As Short) As Date
         Get
-            Return GetRecordDate(mlDBNumber, PeriodOffset(blPeriodStartDateOffset, Period))
+            Return GetRecordDate(mlDBNumber, PeriodOffset(blPeriodStartDateOffset, Period, 4))
         End Get
         Set(ByVal Value As Date)
-            Call SetRecordDate(mlDBNumber, PeriodOffset(blPeriodStartDateOffset, Period), Value)
+            Call SetRecordDate(mlDBNumber, PeriodOffset(blPeriodStartDateOffset, Period, 4), Value)
         End Set
     End Property
 
     Public Property PeriodEndDate(ByVal Period As Short) As Date
         Get
-            Return GetRecordDate(mlDBNumber, PeriodOffset(blPeriodEndDateOffset, Period))
+            Return GetRecordDate(mlDBNumber, PeriodOffset(blPeriodEndDateOffset, Period, 4))
         End Get
         Set(ByVal Value As Date)
-            Call SetRecordDate(mlDBNumber, PeriodOffset(blPeriodEndDateOffset, Period), Value)
+            Call SetRecordDate(mlDBNumber, PeriodOffset(blPeriodEndDateOffset, Period, 4), Value)
         End Set
     End Property
-
-    ''' <summary>
-    ''' Where a period's date sits in a list of dates for periods 1 to 41 that starts at
-    ''' ListOffset; -1 (reads the empty date, writes nothing) for any other period.
-    ''' </summary>
-    Private Function PeriodOffset(ByVal ListOffset As Short, ByVal Period As Short) As Integer
-        If Period < 1 OrElse Period > 41 Then
-            Return -1
-        End If
-        Return ListOffset + (Period - 1) * 4
-    End Function
 
     ''' <summary>
     ''' Every record of the general file starts with its kind at 0, a GUID at 2 and an update

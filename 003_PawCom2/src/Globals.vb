@@ -279,6 +279,15 @@ Partial Friend Module Globals
     End Sub
 
     ''' <summary>
+    ''' The offset of a period's entry (1 to 41) in a list of Width-byte entries; -1, a field the
+    ''' record lacks, for any other period.
+    ''' </summary>
+    Friend Function PeriodOffset(ByVal ListOffset As Integer, ByVal Period As Short, ByVal Width As Integer) As Integer
+        If Period < 1 OrElse Period > 41 Then Return -1
+        Return ListOffset + (Period - 1) * Width
+    End Function
+
+    ''' <summary>
     ''' Zeroes the slot's record buffer for a new record.
     ''' </summary>
     Friend Sub ClearRecordBuffer(ByVal n As Short)
