@@ -16,7 +16,16 @@ Public Class Btrieve
         nullKey = New Byte(254) {}
         ' May give a negative index when no slot is free. btOpen retries allocation and returns
         ' that value if it stays negative.
-        pbIndex = Globals.AllocateThreadIndex()
+        pbIndex = Globals.AllocateThreadIndex(Me)
+    End Sub
+
+    ''' <summary>
+    ''' An instance dropped without btClose closes its file through the engine when it is
+    ''' collected, and its slot comes free for the next allocation.
+    ''' </summary>
+    Protected Overrides Sub Finalize()
+        Globals.ReleaseThreadIndex(pbIndex, Me)
+        MyBase.Finalize()
     End Sub
 
     'Btrieve Functions
@@ -460,13 +469,13 @@ Public Class Btrieve
             ' old slot stays marked open.
             If pbIndex < 0 Then
                 X = 1001
-                pbIndex = Globals.AllocateThreadIndex()
+                pbIndex = Globals.AllocateThreadIndex(Me)
             End If
 
             X = 1002
             If Globals.FileStates(pbIndex).IsOpen = True Then
                 X = 1003
-                pbIndex = Globals.AllocateThreadIndex()
+                pbIndex = Globals.AllocateThreadIndex(Me)
             End If
 
             ' If the index is still no good...
@@ -508,7 +517,7 @@ Public Class Btrieve
                     End If
                     Globals.FileStates(pbIndex).ClearBuffers()
 
-                    pbIndex = Globals.AllocateThreadIndex()
+                    pbIndex = Globals.AllocateThreadIndex(Me)
                     System.GC.Collect()
                     System.GC.WaitForPendingFinalizers()
                 End Try

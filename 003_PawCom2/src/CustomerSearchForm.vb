@@ -163,6 +163,7 @@ Friend NotInheritable Class CustomerSearchForm
 
                 items(idx).SubItems.Add(subitem1)
                 items(idx).SubItems.Add(subitem2)
+                items(idx).Tag = cust.Inactive
 
                 ' Populate the table...
                 '
@@ -181,7 +182,9 @@ Friend NotInheritable Class CustomerSearchForm
         Next
         ' Prepare the light-weight table, once the rows are there to show
         '
-        lstCustomers.VirtualListSize = TotalCustomers
+        ' With ExcludeInactive set (kept in m_bCancel), inactive customers are left out.
+        If m_bCancel Then items = Array.FindAll(items, Function(row) Not CBool(row.Tag))
+        lstCustomers.VirtualListSize = items.Length
         ' End of Preparing Customer Lookup.
 
         ' Cleanup

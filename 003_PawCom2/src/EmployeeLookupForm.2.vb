@@ -112,6 +112,7 @@ Partial Class EmployeeLookupForm
                 AddressListItem.Text = Employee_ptb.Address1
                 EmployeeListLVI(RecordIndex).SubItems.Add(EmpListItem)
                 EmployeeListLVI(RecordIndex).SubItems.Add(AddressListItem)
+                EmployeeListLVI(RecordIndex).Tag = Employee_ptb.Inactive
 
                 If RecordIndex < AllRecs - 1 Then
                     rc = Employee_btr.btGetNext(0, 0)
@@ -123,7 +124,9 @@ Partial Class EmployeeLookupForm
         Next RecordIndex
         ' VirtualListSize must equal the array length, because RetrieveVirtualItem indexes the
         ' array by row number; it is set once the rows are there to show.
-        EmployeeList.VirtualListSize = AllRecs
+        ' With ExcludeInactive set (kept in CancelChg), inactive employees are left out.
+        If CancelChg Then EmployeeListLVI = Array.FindAll(EmployeeListLVI, Function(row) Not CBool(row.Tag))
+        EmployeeList.VirtualListSize = EmployeeListLVI.Length
 
         Employee_btr.btClose()
         Employee_btr = Nothing

@@ -35,6 +35,8 @@ Friend Structure FileState
     Public PeachtreeVersion As Double
     ' Set when the slot is handed out, cleared when its buffers are cleared at close.
     Public Allocated As Boolean
+    ' The Btrieve object the slot was last handed to, kept through its finalization.
+    Public Owner As WeakReference
 
     ''' <summary>
     ''' Zeroes the key buffers and the record buffer and frees the slot for the next allocation.
@@ -76,11 +78,12 @@ Partial Friend Module Globals
     ''' Hands out a slot that is neither open nor handed out, with its buffers ready. The table
     ''' grows as needed; -1 when every slot is taken.
     ''' </summary>
-    Friend Function AllocateThreadIndex() As Short
+    Friend Function AllocateThreadIndex(ByVal Owner As Object) As Short
         SyncLock SlotLock
             For i As Integer = 0 To FileStates.Length - 1
                 If Not FileStates(i).IsOpen AndAlso Not FileStates(i).Allocated Then
                     FileStates(i).Allocated = True
+                    FileStates(i).Owner = New WeakReference(Owner, True)
                     Return CShort(i)
                 End If
             Next
@@ -97,9 +100,27 @@ Partial Friend Module Globals
             End With
             FileStates(n).ClearBuffers()
             FileStates(n).Allocated = True
+            FileStates(n).Owner = New WeakReference(Owner, True)
             Return CShort(n)
         End SyncLock
     End Function
+
+    ''' <summary>
+    ''' Closes the file of a collected Btrieve object's slot through the engine and frees the slot,
+    ''' unless the slot has been handed to another object since.
+    ''' </summary>
+    Friend Sub ReleaseThreadIndex(ByVal Index As Short, ByVal Owner As Object)
+        SyncLock SlotLock
+            If Index < 0 OrElse Index >= FileStates.Length Then Return
+            With FileStates(Index)
+                If .Owner Is Nothing OrElse .Owner.Target IsNot Owner Then Return
+                BtrieveNative.BtrCall(1, .PositionBlock, IntPtr.Zero, 0, New Byte(254) {}, 0, 0)
+                .ClearBuffers()
+                .IsOpen = False
+                .Owner = Nothing
+            End With
+        End SyncLock
+    End Sub
 
     ''' <summary>
     ''' Reports an error of the registration code.

@@ -125,6 +125,7 @@ Friend NotInheritable Class ItemPickerForm
                 nSubItem2.Text = o.ItemClassDescription
                 m_items(lIndex).SubItems.Add(nSubItem1)
                 m_items(lIndex).SubItems.Add(nSubItem2)
+                m_items(lIndex).Tag = o.Inactive
                 ' The first record was fetched before the loop, and another is fetched only when a
                 ' row follows. The number of fetches therefore equals the row count, and o's
                 ' fields are read after each fetch.
@@ -136,7 +137,9 @@ Friend NotInheritable Class ItemPickerForm
         Next
         ''''''
         '' Set the number of records in lve, once the rows are there to show
-        ItemListView.VirtualListSize = nRecs
+        ' With ExcludeInactive set (kept in m_restoreValue), inactive items are left out.
+        If m_restoreValue Then m_items = Array.FindAll(m_items, Function(row) Not CBool(row.Tag))
+        ItemListView.VirtualListSize = m_items.Length
         ' All rows are now held in m_items, and the data file is not read again while the form is
         ' open.
         tm.btClose()

@@ -9,19 +9,21 @@ Friend NotInheritable Class frmSelectCompany
 
     ''' <summary>
     ''' The company folder: the one to preselect going in, the chosen one coming out, without the
-    ''' separator the wrapper adds (empty when none was chosen).
+    ''' separator the wrapper adds (empty when none was chosen or the picker was cancelled).
     ''' </summary>
     Public Property Path() As String
         Get
+            If bob Then Return String.Empty
             Return blt.TrimEnd(COMPANY_PATH_VALUE_NAME(0), COMPANY_PATH_VALUE_NAME_DB(0))
         End Get
         Set(ByVal Value As String)
-            blt = Value
+            blt = Value.TrimEnd(COMPANY_PATH_VALUE_NAME(0), COMPANY_PATH_VALUE_NAME_DB(0))
         End Set
     End Property
 
     Public ReadOnly Property NameOfCompany() As String
         Get
+            If bob Then Return String.Empty
             Return bls
         End Get
     End Property
@@ -31,6 +33,7 @@ Friend NotInheritable Class frmSelectCompany
     ''' </summary>
     Public ReadOnly Property CompanyVersion() As String
         Get
+            If bob Then Return String.Empty
             Return blj
         End Get
     End Property

@@ -47,6 +47,39 @@ Public Class BtrieveTests
                  End Sub)
     End Sub
 
+    ''' <summary>The slot of an object that opened and closed the file, held only by Holder.</summary>
+    <System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)>
+    Private Function OpenedAndClosed(ByVal Holder As List(Of Btrieve)) As Short
+        Dim b As New Btrieve
+        Assert.Equal(0S, b.btOpen(fileName, 0))
+        b.btClose()
+        Holder.Add(b)
+        Return b.ThreadIndex
+    End Function
+
+    ''' <summary>
+    ''' Objects dropped without btClose give their slots back when collected, and a closed object
+    ''' that is collected later leaves its old slot to the object that holds it now.
+    ''' </summary>
+    <Fact>
+    Public Sub DroppedObjectsGiveTheirSlotsBack()
+        Licensed(Sub()
+                     Dim holder As New List(Of Btrieve)
+                     Dim closedSlot As Short = OpenedAndClosed(holder)
+                     Dim kept = OpenWithPeople()
+                     Assert.Equal(closedSlot, kept.ThreadIndex)
+                     holder.Clear()
+                     Dim other As String = Path.Combine(Path.GetDirectoryName(fileName), "OTHER.DAT")
+                     Assert.Equal(0S, CreateFile(other, 20, New Short() {0, 0, 4, 0, 1}))
+                     For i As Integer = 1 To 2000
+                         Assert.Equal(0S, New Btrieve().btOpen(other, 0))
+                     Next
+                     Assert.Equal(0S, kept.btGetFirst(0, 0))
+                     Assert.Equal(10, Id(kept))
+                     kept.btClose()
+                 End Sub)
+    End Sub
+
     <Fact>
     Public Sub MissingFileIsNotFoundAndDuplicateIsRefused()
         Licensed(Sub()

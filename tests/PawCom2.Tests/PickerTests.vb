@@ -23,9 +23,9 @@ Public NotInheritable Class PickerCompany
         Licensed(Sub()
                      Fill("COMPANY.DAT", New CompanyInformation, "CompanyName", {Name})
                      Fill("CHART.DAT", New Chart, "AccountID", {"1010", "1020", "1030"}, "AccountDescription", Names)
-                     Fill("CUSTOMER.DAT", New Customers, "CustomerID", {"C1", "C2", "C3"}, "Index", {1, 2, 3}, "CustomerBillToName", Names)
-                     Fill("EMPLOYEE.DAT", New Employees, "EmployeeID", {"E1", "E2", "E3"}, "EmployeeName", Names, "SalesRep", {False, True, True})
-                     Fill("LINEITEM.DAT", New LineItems, "ItemID", {"I1", "I2", "I3"}, "ItemDescription", Names)
+                     Fill("CUSTOMER.DAT", New Customers, "CustomerID", {"C1", "C2", "C3"}, "Index", {1, 2, 3}, "CustomerBillToName", Names, "Inactive", {False, False, True})
+                     Fill("EMPLOYEE.DAT", New Employees, "EmployeeID", {"E1", "E2", "E3"}, "EmployeeName", Names, "SalesRep", {False, True, True}, "Inactive", {False, False, True})
+                     Fill("LINEITEM.DAT", New LineItems, "ItemID", {"I1", "I2", "I3"}, "ItemDescription", Names, "Inactive", {False, False, True})
                      Fill("VENDOR.DAT", New Vendors, "VendorID", {"V1", "V2", "V3"}, "VendorName", Names)
                      Fill("TAXCODE.DAT", New TaxCodeRecord, "SalesTaxCode", {"T1", "T2", "T3"}, "Description", Names)
                      Fill("JOBS.DAT", New JobData, "JobID", {"J1", "J2", "J3"}, "Index", {1, 2, 3}, "CustomerIndex", {1, 2, 3}, "UsePhases", {True, True, True})
@@ -147,6 +147,31 @@ Public Class PickerTests
                  End Sub)
     End Sub
 
+    ''' <summary>The last row a list picker shows; the picker is then cancelled.</summary>
+    Private Shared Function LastRow(Of T As Form)(ByVal Show As Func(Of Boolean), ByVal List As Func(Of T, ListView), ByVal Cancel As Func(Of T, Button)) As String
+        Dim text As String = Nothing
+        Drive(Of T)(Show, Sub(f)
+                              text = List(f).Items(List(f).VirtualListSize - 1).Text
+                              Cancel(f).PerformClick()
+                          End Sub)
+        Return text
+    End Function
+
+    <Fact>
+    Public Sub ExcludeInactiveLeavesOutTheInactiveCustomerEmployeeAndItem()
+        Dim lastRows As New List(Of String)
+        Licensed(Sub()
+                     For Each exclude In {False, True}
+                         Using c As New SelectCustomer With {.ExcludeInactive = exclude}, e As New SelectEmployee With {.ExcludeInactive = exclude}, i As New SelectLineItem With {.ExcludeInactive = exclude}
+                             lastRows.Add(LastRow(Of CustomerSearchForm)(Function() c.ShowDialog(folder), Function(f) f.lstCustomers, Function(f) f.btnCancel))
+                             lastRows.Add(LastRow(Of EmployeeLookupForm)(Function() e.ShowDialog(folder), Function(f) f.EmployeeList, Function(f) f.CancelButton))
+                             lastRows.Add(LastRow(Of ItemPickerForm)(Function() i.ShowDialog(folder), Function(f) f.ItemListView, Function(f) f.CancelButton))
+                         End Using
+                     Next
+                 End Sub)
+        Assert.Equal({"C3", "E3", "I3", "C2", "E2", "I2"}, lastRows)
+    End Sub
+
     <Fact>
     Public Sub SelectJobHandsBackJobPhaseAndCostAndShowsTheJobsCustomer()
         Licensed(Sub()
@@ -202,6 +227,28 @@ Public Class PickerTests
                          Assert.Equal(2, found)
                          Assert.Equal(company.Folder, p.CompanyPath)
                          Assert.Equal(company.Name, p.CompanyName)
+                     End Using
+                 End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' A preset folder, given with its separator, is preselected and handed back on OK; a cancel
+    ''' after a row was clicked hands back nothing.
+    ''' </summary>
+    <Fact>
+    Public Sub SelectCompanyPreselectsThePresetPathAndHandsBackNothingOnCancel()
+        Licensed(Sub()
+                     Using p As New SelectCompany
+                         p.CompanyPath = folder
+                         Drive(Of frmSelectCompany)(Function() p.ShowDialog() = 1, Sub(f) f.b_Search.PerformClick())
+                         Assert.Equal({company.Folder, company.Name, "27.1"}, {p.CompanyPath, p.CompanyName, p.CompanyVersion})
+                         Drive(Of frmSelectCompany)(Function() p.ShowDialog() = 1,
+                                                    Sub(f)
+                                                        f.CompanyList.Items(0).Selected = True
+                                                        GetType(CompanyLocatorForm).GetMethod("lv_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f.CompanyList, EventArgs.Empty})
+                                                        f.b_CI.PerformClick()
+                                                    End Sub)
+                         Assert.Equal({"", "", ""}, {p.CompanyPath, p.CompanyName, p.CompanyVersion})
                      End Using
                  End Sub)
     End Sub
