@@ -457,6 +457,39 @@ Module AvalaraOperations
         Return ReturnValue
     End Function
 
+    ''' <summary>
+    ''' Makes the shared client from the saved environment and security settings.
+    ''' </summary>
+    Friend Sub ConnectToTaxService()
+        Try
+            ' Any value other than "Production", including an empty one, selects the Sandbox
+            ' environment.
+            If gblAvalaraEnvironment = "Production" Then
+                gblLocalClient = New LocalClient(gblSpecialName, gblPluginVersion, Environment.MachineName, AvaTaxEnvironment.Production)
+            Else
+                gblLocalClient = New LocalClient(gblSpecialName, gblPluginVersion, Environment.MachineName, AvaTaxEnvironment.Sandbox)
+            End If
+
+            Dim accountId As Int32 = 0
+            Try
+                ' A blank or non-numeric account value throws here and falls back to 0. The
+                ' account ID is only used when the security method is not UsernamePassword.
+                accountId = CInt(gblAvalaraAccount)
+            Catch ex As Exception
+                accountId = 0
+            End Try
+            If gblAvalaraSecurityMethod = "UsernamePassword" Then
+                gblLocalClient.WithSecurity(gblAvalaraUsername, gblAvalaraPassword)
+            Else
+                gblLocalClient.WithSecurity(accountId, gblAvalaraKey)
+            End If
+        Catch avaError As AvaTaxError
+            ShowAvataxError("Initializing client service", avaError)
+        Catch ex As Exception
+            MsgBox("General error initializing Client service: there may be a problem with your Internet connection:" & vbCrLf & ex.Message)
+        End Try
+    End Sub
+
     Friend Sub GetCompanyID()
         ' Read the list of companies from AvaTax to determine our company ID.
 

@@ -411,10 +411,9 @@ Module Global1
         Dim VF As String = "" ' File to hold all versioning information
         Dim F As String
 
-        F = Path.ToUpper
-        ' The path is upper-cased first, so a path that already names version.txt in any case is
-        ' used as given.
-        If Not F.EndsWith("VERSION.TXT") Then F = F + "\VERSION.TXT"
+        F = Path
+        ' A path that already names version.txt, in any case, is used as given.
+        If Not F.ToUpper.EndsWith("VERSION.TXT") Then F = F + "\VERSION.TXT"
         Try
             Dim vFile As New System.IO.StreamReader(F)
             VF = vFile.ReadLine

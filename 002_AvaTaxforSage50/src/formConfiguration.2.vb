@@ -272,8 +272,10 @@ Partial Public Class formConfiguration
 		Conn_GroupBox_Authentication.Visible = False
 		Conn_GroupBox_Other.Visible = False
 
-		' The test builds its own local client; the global client is only cleared here.
+		' The test builds its own local client; the shared client is made again from the settings
+		' being tested.
 		gblClient = Nothing
+		ConnectToTaxService()
 		Dim Client As LocalClient = Nothing
 
 		Try

@@ -39,8 +39,8 @@ Public Class frmSelectSage50Company
             With drvx
                 If .IsReady() AndAlso (.DriveType = DriveType.Fixed OrElse .DriveType = DriveType.Network) Then
                     If mDrive = "" Then mDrive = .Name
-                    ' Later code takes the first three characters of the item text as the drive
-                    ' root, e.g. "C:\", so the name must come first.
+                    ' Later code takes the item text before the two spaces as the drive root,
+                    ' e.g. "C:\" or "/", so the name must come first.
                     cbDrives.Items.Add(.Name & "  " & .VolumeLabel)
                 End If
             End With
@@ -67,7 +67,7 @@ Public Class frmSelectSage50Company
         ' cbDrives_SelectedIndexChanged, which setting SelectedItem triggers.
         On Error Resume Next
         For Each lStr In cbDrives.Items
-            If lStr.ToString.Substring(0, 3).ToUpper = mDrive.ToUpper Then
+            If lStr.Substring(0, lStr.IndexOf("  ")).ToUpper = mDrive.ToUpper Then
                 tbPath.Text = mCompanyPath
                 ' This raises cbDrives_SelectedIndexChanged, which builds the tree and the company
                 ' list. If no drive item matches, both stay empty.
@@ -181,7 +181,8 @@ Public Class frmSelectSage50Company
         Dim outer As String() = Nothing
         Dim cnt As Integer = 0
         Dim cnt2 As Integer
-        mDrive = cbDrives.SelectedItem.ToString.Substring(0, 3)
+        mDrive = cbDrives.SelectedItem.ToString
+        mDrive = mDrive.Substring(0, mDrive.IndexOf("  "))
         dir = New DirectoryInfo(mDrive)
         node = New TreeNode(mDrive)
         Me.Cursor = Cursors.WaitCursor
@@ -289,7 +290,8 @@ Public Class frmSelectSage50Company
         ' Loading stays set from form load until the first drive change finishes. Until then, node
         ' selection made by code does not trigger a rescan.
         If Loading Then Exit Sub
-        tbPath.Text = e.Node.FullPath
+        ' The drive root already ends in a separator, so the one FullPath adds after it is dropped.
+        tbPath.Text = e.Node.FullPath.Replace(mDrive & "\", mDrive)
         mCompanyFolderPath = tbPath.Text
         GetCompanies()
     End Sub
@@ -298,7 +300,7 @@ Public Class frmSelectSage50Company
         ' subfolders on the first expand only.
         If e.Node.Nodes.Count > 0 AndAlso e.Node.FirstNode.Text = "*" Then
             e.Node.FirstNode.Remove()
-            Dim dir As New DirectoryInfo(e.Node.FullPath)
+            Dim dir As New DirectoryInfo(e.Node.FullPath.Replace(mDrive & "\", mDrive))
             Fill(dir, e.Node)
             mCompanyFolderPath = dir.FullName
             GetCompanies()

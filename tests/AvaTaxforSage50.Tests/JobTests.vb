@@ -98,6 +98,55 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Public Sub CredentialsSetInConfigurationReachTheSharedClient()
+        Settings(CompanyFolder:=company.Folder, CompanyCode:="BELLWOOD")
+        gblAvalaraPassword = "wrong"
+        UpdateXmlGeneralData()
+        gblSage50CompanyID = 0
+        [When](Of formMain)(Sub(f)
+                                f.ToolStrip_MenuItem_Configuration.PerformClick()
+                                f.Close()
+                            End Sub)
+        [When](Of formConfiguration)(Sub(f)
+                                         Raise(f.Conn_Security_Button_Edit, "Click")
+                                         f.Conn_Security_Textbox_Password.Text = "StandIn-Pass1"
+                                         Raise(f.Conn_Security_Textbox_Password, "Leave")
+                                         f.Close()
+                                     End Sub)
+        Licensed(Sub() Run(Function() New formMain))
+        Assert.Equal(102, gblSage50CompanyID)
+    End Sub
+
+    ''' <summary>
+    ''' The drive "/" lists its folders; the company chosen in the folder tree is taken, with the
+    ''' version text read from its folder, whose name has lower-case letters.
+    ''' </summary>
+    <Fact>
+    Public Sub CompanyIsChosenInTheFolderTreeWithItsVersion()
+        Settings()
+        Dim shown As String() = Nothing
+        [When](Of formConfiguration)(Sub(f)
+                                         Raise(f.Sage_Button_SelectCompany, "Click")
+                                         shown = {f.Sage_Label_CompanyName.Text, f.Sage_Label_Version.Text}
+                                         f.Close()
+                                     End Sub)
+        [When](Of frmSelectSage50Company)(Sub(f)
+                                              f.cbDrives.SelectedItem = f.cbDrives.Items.Cast(Of String).First(Function(d) d.StartsWith("/  "))
+                                              Dim node As TreeNode = f.tvDirectories.Nodes(0)
+                                              For Each folder In Place.Root.Split({"/"c}, StringSplitOptions.RemoveEmptyEntries)
+                                                  node.Expand()
+                                                  node = node.Nodes.Cast(Of TreeNode).First(Function(n) n.Text = folder)
+                                              Next
+                                              f.tvDirectories.SelectedNode = node
+                                              f.lvCompanies.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(1).Text = company.Name).Selected = True
+                                              Raise(f.lvCompanies, "Click")
+                                              Raise(f.btnOK, "Click")
+                                          End Sub)
+        Licensed(Sub() Run(Function() New formConfiguration))
+        Assert.Equal({company.Name, "Accounting 2020"}, shown)
+    End Sub
+
+    <Fact>
     Public Sub AccountDataAndAuditLogAreShown()
         Settings()
         [When](Of formConfiguration)(Sub(f)
