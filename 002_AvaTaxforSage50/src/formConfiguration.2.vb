@@ -272,10 +272,8 @@ Partial Public Class formConfiguration
 		Conn_GroupBox_Authentication.Visible = False
 		Conn_GroupBox_Other.Visible = False
 
-		' The test builds its own local client; the shared client is made again from the settings
-		' being tested.
+		' The test builds its own local client; the global client is only cleared here.
 		gblClient = Nothing
-		ConnectToTaxService()
 		Dim Client As LocalClient = Nothing
 
 		Try
@@ -421,6 +419,7 @@ Partial Public Class formConfiguration
 		gblAvalaraURL = Constants.AVATAX_PRODUCTION_URL
 		Conn_Environment_Textbox_URL.Text = gblAvalaraURL
 		UpdateXmlGeneralData()
+		ConnectToTaxService()
 	End Sub
 
 	Private Sub SetSandboxEnvironment()
@@ -430,6 +429,7 @@ Partial Public Class formConfiguration
 		gblAvalaraURL = Constants.AVATAX_SANDBOX_URL
 		Conn_Environment_Textbox_URL.Text = gblAvalaraURL
 		UpdateXmlGeneralData()
+		ConnectToTaxService()
 	End Sub
 
 	Private Sub Conn_Security_Button_Edit_Click(sender As Object, e As EventArgs) Handles Conn_Security_Button_Edit.Click
@@ -463,6 +463,7 @@ Partial Public Class formConfiguration
 		gblAvalaraSecurityMethod = "AccountKey"
 		UnDoEditMode()  'go back into "view" (no editing) mode
 		UpdateXmlGeneralData()
+		ConnectToTaxService()
 
 	End Sub
 
@@ -472,6 +473,7 @@ Partial Public Class formConfiguration
 		gblAvalaraSecurityMethod = "UsernamePassword"
 		UnDoEditMode()  'go back into "view" (no editing) mode
 		UpdateXmlGeneralData()
+		ConnectToTaxService()
 
 	End Sub
 
@@ -501,6 +503,7 @@ Partial Public Class formConfiguration
 		' username boxes below follow the same rule.
 		gblAvalaraAccount = Conn_Security_TextBox_AccountID.Text
 		UpdateXmlGeneralData()
+		ConnectToTaxService()
 	End Sub
 
 	Private Sub Conn_Security_TextBox_LicenseKey_Enter(sender As Object, e As EventArgs) Handles Conn_Security_TextBox_LicenseKey.Enter
@@ -511,6 +514,7 @@ Partial Public Class formConfiguration
 	Private Sub Conn_Security_TextBox_LicenseKey_Leave(sender As Object, e As EventArgs) Handles Conn_Security_TextBox_LicenseKey.Leave
 		gblAvalaraKey = Conn_Security_TextBox_LicenseKey.Text
 		UpdateXmlGeneralData()
+		ConnectToTaxService()
 
 	End Sub
 
@@ -522,6 +526,7 @@ Partial Public Class formConfiguration
 	Private Sub Conn_Security_Textbox_Password_Leave(sender As Object, e As EventArgs) Handles Conn_Security_Textbox_Password.Leave
 		gblAvalaraPassword = Conn_Security_Textbox_Password.Text
 		UpdateXmlGeneralData()
+		ConnectToTaxService()
 
 	End Sub
 
@@ -533,6 +538,7 @@ Partial Public Class formConfiguration
 	Private Sub Conn_Security_Textbox_Username_Leave(sender As Object, e As EventArgs) Handles Conn_Security_Textbox_Username.Leave
 		gblAvalaraUsername = Conn_Security_Textbox_Username.Text
 		UpdateXmlGeneralData()
+		ConnectToTaxService()
 
 	End Sub
 

@@ -241,8 +241,7 @@ Public Class formMain
         Dim dlg As New formConfiguration
         dlg.Owner = Me
         dlg.ShowDialog()
-        ' The environment or the credentials may have changed: the shared client is made again.
-        ConnectToTaxService()
+        ' The company code may have changed: its ID is looked up again.
         GetCompanyID()
 
         If gblSage50CompanyName = "" Then

@@ -10,7 +10,6 @@ Public Class frmItemTaxCode
     Private Sub frmItemTaxCode_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         Dim itemTaxCode As String
-        Dim itemCount As Integer = 0
 
         Me.labelItemID.Text = gblItemTaxCodes(CInt(gblSelectedItemTaxCode)).ItemID
         itemTaxCode = gblItemTaxCodes(CInt(gblSelectedItemTaxCode)).TaxCode
@@ -25,19 +24,17 @@ Public Class frmItemTaxCode
         lvItemTaxCode.Items.Add(BlankRecord)
 
         For index As Integer = 0 To gblNumberOfAvaTaxTaxCodeRecords - 1
-            ' The count goes up before it is used, so each row sits one past its array index. For
-            ' example, gblAvaTaxTaxCodes(0) is row 1.
-            itemCount += 1
             Dim record As New ListViewItem(gblAvaTaxTaxCodes(index).TaxCode)
             record.SubItems.Add(gblAvaTaxTaxCodes(index).Description)
             lvItemTaxCode.Items.Add(record)
-            If gblAvaTaxTaxCodes(index).TaxCode = itemTaxCode Then
-                SelectedItem = itemCount
-            End If
         Next
         lvItemTaxCode.HeaderStyle = ColumnHeaderStyle.None
         lvItemTaxCode.FullRowSelect = True
         lvItemTaxCode.Sorting = SortOrder.Ascending
+        ' The item's code is found once the rows are sorted; an item with no code gets the blank row.
+        For row As Integer = lvItemTaxCode.Items.Count - 1 To 0 Step -1
+            If lvItemTaxCode.Items(row).Text = itemTaxCode Then SelectedItem = row
+        Next
         If SelectedItem >= 0 Then
             lvItemTaxCode.Items(SelectedItem).Selected = True
             lvItemTaxCode.Select()

@@ -18,6 +18,9 @@ Friend NotInheritable Class frmSelectCompany
         End Get
         Set(ByVal Value As String)
             blt = Value.TrimEnd(COMPANY_PATH_VALUE_NAME(0), COMPANY_PATH_VALUE_NAME_DB(0))
+            ' An earlier pick's name and version don't go with a preset folder that no row lists.
+            bls = String.Empty
+            blj = String.Empty
         End Set
     End Property
 

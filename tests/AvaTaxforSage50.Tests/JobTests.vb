@@ -102,7 +102,7 @@ Public Class JobTests
         Settings(CompanyFolder:=company.Folder, CompanyCode:="BELLWOOD")
         gblAvalaraPassword = "wrong"
         UpdateXmlGeneralData()
-        gblSage50CompanyID = 0
+        Dim idBeforeClose As Integer = 0
         [When](Of formMain)(Sub(f)
                                 f.ToolStrip_MenuItem_Configuration.PerformClick()
                                 f.Close()
@@ -111,10 +111,13 @@ Public Class JobTests
                                          Raise(f.Conn_Security_Button_Edit, "Click")
                                          f.Conn_Security_Textbox_Password.Text = "StandIn-Pass1"
                                          Raise(f.Conn_Security_Textbox_Password, "Leave")
+                                         gblSage50CompanyID = 0
+                                         Raise(f.Sage_TextBox_CompanyCode, "Leave")
+                                         idBeforeClose = gblSage50CompanyID
                                          f.Close()
                                      End Sub)
         Licensed(Sub() Run(Function() New formMain))
-        Assert.Equal(102, gblSage50CompanyID)
+        Assert.Equal(102, idBeforeClose)
     End Sub
 
     ''' <summary>
@@ -172,6 +175,7 @@ Public Class JobTests
                                          Raise(f.TaxCodes_Button_Synchronize, "Click")
                                          ClickRow(f.TaxCodes_ListView_ItemCodes, "I3")
                                          ClickRow(f.TaxCodes_ListView_ShipOptions, "Courier")
+                                         ClickRow(f.TaxCodes_ListView_ItemCodes, "I3")
                                          f.Close()
                                      End Sub)
         [When](Of frmItemTaxCode)(Sub(f)
@@ -182,7 +186,13 @@ Public Class JobTests
                                      f.lvShipOption.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "FR020000").Selected = True
                                      Raise(f.buttonOK, "Click")
                                  End Sub)
+        Dim preselected As String = Nothing
+        [When](Of frmItemTaxCode)(Sub(f)
+                                      preselected = f.lvItemTaxCode.SelectedItems(0).Text
+                                      Raise(f.buttonOK, "Click")
+                                  End Sub)
         Licensed(Sub() Run(Function() New formConfiguration))
+        Assert.Equal("BW-TOOLS", preselected)
         Assert.Contains("<ItemID>I3</ItemID><TaxCode>BW-TOOLS</TaxCode>", File.ReadAllText(Path.Combine(company.Folder, "AvaTaxItemTaxCodes.xml")))
         Assert.Contains(">Courier</ShipMethod><TaxCode xmlns=""FR020000"">FR020000</TaxCode>", File.ReadAllText(Path.Combine(company.Folder, "AvaTaxShipOptions.xml")))
     End Sub

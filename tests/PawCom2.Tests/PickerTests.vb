@@ -232,7 +232,8 @@ Public Class PickerTests
     End Sub
 
     ''' <summary>
-    ''' A preset folder, given with its separator, is preselected and handed back on OK; a cancel
+    ''' A preset folder, given with its separator, is preselected and handed back on OK; a preset
+    ''' folder that no row lists comes back without the earlier pick's name and version; a cancel
     ''' after a row was clicked hands back nothing.
     ''' </summary>
     <Fact>
@@ -242,6 +243,9 @@ Public Class PickerTests
                          p.CompanyPath = folder
                          Drive(Of frmSelectCompany)(Function() p.ShowDialog() = 1, Sub(f) f.b_Search.PerformClick())
                          Assert.Equal({company.Folder, company.Name, "27.1"}, {p.CompanyPath, p.CompanyName, p.CompanyVersion})
+                         p.CompanyPath = company.Folder & "-unlisted\"
+                         Drive(Of frmSelectCompany)(Function() p.ShowDialog() = 1, Sub(f) f.b_Search.PerformClick())
+                         Assert.Equal({company.Folder & "-unlisted", "", ""}, {p.CompanyPath, p.CompanyName, p.CompanyVersion})
                          Drive(Of frmSelectCompany)(Function() p.ShowDialog() = 1,
                                                     Sub(f)
                                                         f.CompanyList.Items(0).Selected = True
