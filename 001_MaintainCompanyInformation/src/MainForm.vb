@@ -95,6 +95,10 @@ Public Class MainForm
             b.btClose()
             c = Nothing
 
+        Else
+            MsgBox("Could not open Peachtree company data.  Status = " & b_)
+            mCompanyPath = ""
+            Exit Sub
         End If
 
         ' Destroy the objects.
@@ -118,9 +122,8 @@ Public Class MainForm
 
     Private Sub ToolStripButtonOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButtonOK.Click
 
+        ' UpdateInfo closes the form itself when the record was saved.
         UpdateInfo()
-
-        Me.Close()
 
     End Sub
 
