@@ -356,6 +356,7 @@ Friend Class AccountingSoftwareRoutines
 
             GetShipToAddress = address
         End If
+        MyBtrieve.btClose()
     End Function
 
     Private Sub GetStartAndEndPeriod(ByVal StartDate As Date, ByVal EndDate As Date, ByRef StartPeriod As Integer, ByRef EndPeriod As Integer)
@@ -631,7 +632,7 @@ Friend Class AccountingSoftwareRoutines
                             ' gblNumberOfItemTaxCodeRecords entries are searched.
                             Line.taxCode = "O0000000"
                             For i As Integer = 0 To gblNumberOfItemTaxCodeRecords - 1
-                                If gblItemTaxCodes(i).ItemID = LineItems.ItemID Then
+                                If gblItemTaxCodes(i).ItemID = Line.itemCode Then
                                     Line.taxCode = gblItemTaxCodes(i).TaxCode
                                     Exit For
                                 End If
@@ -649,6 +650,10 @@ Friend Class AccountingSoftwareRoutines
                 Status = RowBtrieve.btGetNext(1S, 0S)
             End If
         Loop
+        ChartBtrieve.btClose()
+        ItemsBtrieve.btClose()
+        RowBtrieve.btClose()
+        HdrBtrieve.btClose()
         Return TmpLines
     End Function
 
@@ -927,6 +932,7 @@ Friend Class AccountingSoftwareRoutines
         CustomerBtrieve.btClose()
         CustomerBtrieve = Nothing
         Customers = Nothing
+        RowBtrieve.btClose()
         HdrBtrieve.btClose()
         HdrBtrieve = Nothing
 
@@ -1117,6 +1123,7 @@ Friend Class AccountingSoftwareRoutines
             ' Any failure on the first read, including an empty file, throws instead of returning
             ' an empty list.
             If Status <> bts.OK Then
+                MyBtrieve.btClose()
                 Throw New Exception("Could Not read Sage50 TaxCode file.  Status=" + CStr(Status))
             Else
                 Do While (Status = bts.OK)
@@ -1304,7 +1311,7 @@ Friend Class AccountingSoftwareRoutines
                 ' Only the name and address fields are written back. The other company fields keep
                 ' their stored values.
                 With CompanyData.Address
-                    myCompany.Name = .Name
+                    myCompany.CompanyName = .Name
                     myCompany.Address1 = .Address1
                     myCompany.Address2 = .Address2
                     myCompany.City = .City
@@ -1356,9 +1363,11 @@ Friend Class AccountingSoftwareRoutines
                 If Status = bts.OK Then
                     MsgBox("Sage50 Address updated successfully.")
                 Else
+                    myBtrieve.btClose()
                     Throw New Exception("Could Not update address in Sage50 Address.dat file.  Status=" + CStr(Status))
                 End If
             Else
+                myBtrieve.btClose()
                 Throw New Exception("Could not find original address in Sage50 Address.dat file.  Status=" + CStr(Status))
             End If
             myBtrieve.btClose()
@@ -1544,8 +1553,8 @@ Friend Class AccountingSoftwareRoutines
             Loop
         End If
 
-        ' This re-reads the header buffer onto the linked record. From here on, when TaxPayment is
-        ' non-zero, every read of MyHdr sees the linked record's fields.
+        ' This reads the linked record into the header buffer to update it, then reads the
+        ' selected header back so later reads of MyHdr see the selected record's fields.
         If TaxPayment <> 0 Then
             JrnlBtrieve.SetKeyInt32(TaxPayment, 0S)
             Status = JrnlBtrieve.btGetEqual(1S, 0S)
@@ -1553,6 +1562,9 @@ Friend Class AccountingSoftwareRoutines
                 MyHdr.PaidOnInvoice = CDec(MyHdr.PaidOnInvoice) - NewTax
                 Status = JrnlBtrieve.btUpdate(1S, 0S)
             End If
+            JrnlBtrieve.SetKeyInt32(gblSelectedTransaction.NRecord, 0S)
+            Status = JrnlBtrieve.btGetEqual(1S, 0S)
+            If Status <> bts.OK Then TransactionFailed = True
         End If
 
         ' This runs only when no tax row was rewritten. The new row's AccountIndex comes from
@@ -1584,6 +1596,7 @@ Friend Class AccountingSoftwareRoutines
 
             Status = JrnlRowBtrieve.btInsert(0S)
             If Status <> bts.OK Then
+                TransactionFailed = True
                 WarningMsgBox("Insert of new tax line failed. Status = " + CStr(Status))
             End If
 
@@ -1731,9 +1744,11 @@ Friend Class AccountingSoftwareRoutines
                 If Status = bts.OK Then
                     MsgBox("Sage50 Address updated successfully.")
                 Else
+                    myBtrieve.btClose()
                     Throw New Exception("Could Not update address in Sage50 Address.dat file.  Status=" + CStr(Status))
                 End If
             Else
+                myBtrieve.btClose()
                 Throw New Exception("Could not find original address in Sage50 Address.dat file.  Status=" + CStr(Status))
             End If
             myBtrieve.btClose()
