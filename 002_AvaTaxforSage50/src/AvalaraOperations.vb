@@ -204,11 +204,15 @@ Module AvalaraOperations
                             Transaction.MyStatus = "Calculate only" Or
                             Transaction.MyStatus = "Unposted") Then
 
-                        Dim UncommitModel As TransactionModel = gblLocalClient.GetTransactionById(Transaction.RestID)
+                        Try
+                            Dim UncommitModel As TransactionModel = gblLocalClient.GetTransactionById(Transaction.RestID)
 
-                        If UncommitModel IsNot Nothing Then
-                            UncommitModel = gblLocalClient.UncommitTransaction(gblSage50CompanyCode, UncommitModel.code, UncommitModel.type)
-                        End If
+                            If UncommitModel IsNot Nothing Then
+                                UncommitModel = gblLocalClient.UncommitTransaction(gblSage50CompanyCode, UncommitModel.code, UncommitModel.type)
+                            End If
+                        Catch ex As Exception
+                            gblLocalEventLog.WriteEntry("UncommitTransaction error: " & ex.Message, EventLogEntryType.Error)
+                        End Try
                     End If
 
                     Try
@@ -579,6 +583,10 @@ Module AvalaraOperations
         ' Organize the address for validation and the result for return.
 
         Dim Results As New AddressResolutionModel
+
+        If OriginalAddress Is Nothing Then
+            Return Nothing
+        End If
 
         Try
             With OriginalAddress
