@@ -418,9 +418,11 @@ Module Global1
             Dim vFile As New System.IO.StreamReader(F)
             VF = vFile.ReadLine
             vFile.Close()
+            If VF Is Nothing Then Throw New System.IO.EndOfStreamException()
         Catch
             Flavor = "<unknown>"
             Version = 0
+            Exit Sub
         End Try
 
         If VF.StartsWith("F") Then VF = VF.Substring(1)
