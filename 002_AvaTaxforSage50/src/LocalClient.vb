@@ -122,11 +122,13 @@ Public Class LocalClient
         Try
             Return myClient.WithSecurity(accountId, licenseKey)
         Catch ex As AvaTaxError
-            Try
-                gblLocalEventLog.WriteEntry("   With failed: " + ex.Message, EventLogEntryType.Error)
-            Catch ex1 As Exception
-                ShowEventLogError("WithSecurity", ex1)
-            End Try
+            If gblEventLogging Then
+                Try
+                    gblLocalEventLog.WriteEntry("   With failed: " + ex.Message, EventLogEntryType.Error)
+                Catch ex1 As Exception
+                    ShowEventLogError("WithSecurity", ex1)
+                End Try
+            End If
             ShowAvataxError("WithSecurity", ex)
             Return Nothing
         End Try
@@ -316,10 +318,9 @@ Public Class LocalClient
             If gblEventLogging Then
                 LogError("ListTaxCodesByCompany error: " + ex.Message, ex)
             End If
-            ' This filter runs the other way from ListTaxCodes and QueryCompanies. The error is
-            ' shown only when its number is 3, and every other number returns Nothing without a
-            ' message.
-            If ex.error.error.details(0).number = 3 Then ShowAvataxError("ListTaxCodesByCompany", ex)
+            ' As in ListTaxCodes and QueryCompanies, one number is kept from the user. Number 3
+            ' returns Nothing without a message, and every other number is shown first.
+            If ex.error.error.details(0).number <> 3 Then ShowAvataxError("ListTaxCodesByCompany", ex)
             Return Nothing
         End Try
         If gblEventLogging Then
