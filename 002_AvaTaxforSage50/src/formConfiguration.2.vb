@@ -146,11 +146,11 @@ Partial Public Class formConfiguration
 				End If
 
 				If RealAccount.subscriptions IsNot Nothing Then
-					AccountData = AccountData & vbNewLine & "Subscriptions:  " & RealAccount.subscriptions.ToString
+					AccountData = AccountData & vbNewLine & "Subscriptions:  " & String.Join(", ", RealAccount.subscriptions)
 				End If
 
 				If RealAccount.users IsNot Nothing Then
-					AccountData = AccountData & vbNewLine & "Users:  " & RealAccount.users.ToString
+					AccountData = AccountData & vbNewLine & "Users:  " & String.Join(", ", RealAccount.users)
 				End If
 
 				MsgBox(AccountData, MsgBoxStyle.OkOnly, "Account Information")
@@ -311,6 +311,10 @@ Partial Public Class formConfiguration
 		End Try
 
 		'Exercise Client.Ping method.  This checks to make sure we can actually connect to eh server
+		If Client Is Nothing Then
+			Me.Cursor = Cursors.Default
+			Exit Sub
+		End If
 		Dim PingResult As PingResultModel = Client.Ping()
 		If PingResult Is Nothing Then
 			MsgBox("Ping of server failed for unknown reason")
