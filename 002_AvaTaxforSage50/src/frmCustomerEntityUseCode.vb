@@ -38,6 +38,7 @@ Public Class frmCustomerEntityUseCode
             Catch ex As AvaTaxError
                 MsgBox("AvaTax error fetching Use Codes: " & ex.error.error.message & vbCrLf & ex.error.error.details(0).description)
             Catch Ex As Exception
+                MsgBox("Error fetching Use Codes: " & Ex.Message)
 
             End Try
             ' On any fetch failure GetResult stays Nothing, and the list holds only the blank row
