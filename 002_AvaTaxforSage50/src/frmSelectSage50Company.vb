@@ -75,6 +75,7 @@ Public Class frmSelectSage50Company
                 Exit For
             End If
         Next
+        Loading = False
         If IsCompanyPath Then
             lvCompanies.Focus()
         Else
@@ -166,6 +167,7 @@ Public Class frmSelectSage50Company
             Me.Close()
         End If
         frmSelect.Close()
+        frmSelect.Dispose()
         frmSelect = Nothing
     End Sub
 
@@ -225,9 +227,9 @@ Public Class frmSelectSage50Company
             Else
                 nodeFound = False
                 For Each tnode As TreeNode In nodePath.Nodes
-                    ' The match is case-sensitive, so a path segment whose case differs from the
-                    ' directory name stops the walk at the parent.
-                    If tnode.Text = foo Then
+                    ' The match ignores case, so a path segment whose case differs from the
+                    ' directory name still matches it.
+                    If String.Equals(tnode.Text, foo, StringComparison.OrdinalIgnoreCase) Then
                         nodePath = tnode
                         mCompanyPath = nodePath.FullPath
                         ' Only intermediate nodes are expanded; the last matched node stays
@@ -326,7 +328,12 @@ Public Class frmSelectSage50Company
             ' the columns show.
             .View = View.Details
             Dim di As New DirectoryInfo(mCompanyFolderPath)
-            For Each dir As DirectoryInfo In di.GetDirectories
+            Dim dirs As DirectoryInfo() = New DirectoryInfo() {}
+            Try
+                dirs = di.GetDirectories
+            Catch ex As Exception
+            End Try
+            For Each dir As DirectoryInfo In dirs
                 fCount = 0
                 Try
                     For Each fileI As FileInfo In dir.GetFiles
@@ -391,7 +398,7 @@ Public Class frmSelectSage50Company
                 End Try
             Next
         End With
-        If lvCompanies.Items.Count > 0 Then lvCompanies.Items(0).Selected = True
+        If lvCompanies.Items.Count > 0 AndAlso lvCompanies.SelectedItems.Count = 0 Then lvCompanies.Items(0).Selected = True
         Me.Cursor = Cursors.Default
     End Sub
     ''' <summary>
@@ -436,17 +443,21 @@ Public Class frmSelectSage50Company
                                             End If
                                             Exit For
                                         Next
+                                        regSubKey3.Close()
                                     End If
                                 Next
+                                regSubKey2.Close()
                             End If
 
                         Next
+                        regSubKey.Close()
                     End If
                 Catch ex As Exception
 
                 End Try
             End If
         Next
+        baseKey.Close()
         Return findKey
     End Function
     Private Sub UpdateSelectedCompany()
