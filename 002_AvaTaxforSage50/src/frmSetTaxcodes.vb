@@ -181,6 +181,7 @@ Public Class frmSetTaxcodes
         Try
             ASR.UpdateCustomerTaxCodes(toUpdate)
         Catch ex As Exception
+            MsgBox("Error updating tax codes:" & vbNewLine & ex.Message)
         End Try
 
         ' Reloading shows the updated codes and clears all checkmarks.
