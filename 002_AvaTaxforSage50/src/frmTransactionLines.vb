@@ -38,18 +38,18 @@ Public Class frmTransactionLines
             ' lines still load.
             Try
                 ' Subitems must be added in the designer's column order, so each row fills all 41
-                ' columns. Reading Value on an empty nullable throws before Items.Add, so that
-                ' line gets no row.
-                Dim Lvi As New ListViewItem(Line.id.Value.ToString)
-                Lvi.SubItems.Add(Line.transactionId.Value.ToString)
+                ' columns. An empty nullable shows as an empty string, so every line gets a
+                ' row.
+                Dim Lvi As New ListViewItem(Line.id.ToString)
+                Lvi.SubItems.Add(Line.transactionId.ToString)
                 Lvi.SubItems.Add(Line.lineNumber)
-                Lvi.SubItems.Add(Line.boundaryOverrideId.Value.ToString)
+                Lvi.SubItems.Add(Line.boundaryOverrideId.ToString)
                 Lvi.SubItems.Add(Line.customerUsageType)
                 Lvi.SubItems.Add(Line.entityUseCode)
                 Lvi.SubItems.Add(Line.description)
-                Lvi.SubItems.Add(Line.destinationAddressId.Value.ToString)
-                Lvi.SubItems.Add(Line.originAddressId.Value.ToString)
-                Lvi.SubItems.Add(Line.discountAmount.Value.ToString)
+                Lvi.SubItems.Add(Line.destinationAddressId.ToString)
+                Lvi.SubItems.Add(Line.originAddressId.ToString)
+                Lvi.SubItems.Add(Line.discountAmount.ToString)
                 ' An empty string keeps the later values under their own columns when this value
                 ' is missing.
                 If Line.discountTypeId.HasValue Then
@@ -57,26 +57,26 @@ Public Class frmTransactionLines
                 Else
                     Lvi.SubItems.Add("")
                 End If
-                Lvi.SubItems.Add(Line.exemptAmount.Value.ToString)
-                Lvi.SubItems.Add(Line.exemptCertId.Value.ToString)
+                Lvi.SubItems.Add(Line.exemptAmount.ToString)
+                Lvi.SubItems.Add(Line.exemptCertId.ToString)
                 Lvi.SubItems.Add(Line.certificateId)
                 Lvi.SubItems.Add(Line.exemptNo)
-                Lvi.SubItems.Add(Line.isItemTaxable.Value.ToString)
-                Lvi.SubItems.Add(Line.isSSTP.Value.ToString)
+                Lvi.SubItems.Add(Line.isItemTaxable.ToString)
+                Lvi.SubItems.Add(Line.isSSTP.ToString)
                 Lvi.SubItems.Add(Line.itemCode)
-                Lvi.SubItems.Add(Line.lineAmount.Value.ToString)
-                Lvi.SubItems.Add(Line.quantity.Value.ToString)
+                Lvi.SubItems.Add(Line.lineAmount.ToString)
+                Lvi.SubItems.Add(Line.quantity.ToString)
                 Lvi.SubItems.Add(Line.ref1)
                 Lvi.SubItems.Add(Line.ref2)
-                Lvi.SubItems.Add(Line.reportingDate.Value.ToString)
+                Lvi.SubItems.Add(Line.reportingDate.ToString)
                 Lvi.SubItems.Add(Line.revAccount)
-                Lvi.SubItems.Add(Line.sourcing.Value.ToString)
-                Lvi.SubItems.Add(Line.tax.Value.ToString)
-                Lvi.SubItems.Add(Line.taxableAmount.Value.ToString)
-                Lvi.SubItems.Add(Line.taxCalculated.Value.ToString)
+                Lvi.SubItems.Add(Line.sourcing.ToString)
+                Lvi.SubItems.Add(Line.tax.ToString)
+                Lvi.SubItems.Add(Line.taxableAmount.ToString)
+                Lvi.SubItems.Add(Line.taxCalculated.ToString)
                 Lvi.SubItems.Add(Line.taxCode)
-                Lvi.SubItems.Add(Line.taxCodeId.Value.ToString)
-                Lvi.SubItems.Add(Line.taxDate.Value.ToString)
+                Lvi.SubItems.Add(Line.taxCodeId.ToString)
+                Lvi.SubItems.Add(Line.taxDate.ToString)
                 Lvi.SubItems.Add(Line.taxEngine)
                 If Not Line.taxOverrideType.HasValue Then
                     Lvi.SubItems.Add("")
@@ -84,7 +84,7 @@ Public Class frmTransactionLines
                     Lvi.SubItems.Add(Line.taxOverrideType.Value.ToString)
                 End If
                 Lvi.SubItems.Add(Line.businessIdentificationNo)
-                Lvi.SubItems.Add(Line.taxOverrideAmount.Value.ToString)
+                Lvi.SubItems.Add(Line.taxOverrideAmount.ToString)
                 If Line.taxOverrideReason Is Nothing Then
                     Lvi.SubItems.Add("")
                 Else
