@@ -78,6 +78,7 @@ Public Class frmValidateCompanyAddress
             ' Earlier results are cleared first so a failed or rejected run never leaves a stale
             ' address or coordinates on screen.
             ClearValidatedData()
+            AddressButtonSaveValidated.Enabled = False
             Me.Cursor = Cursors.WaitCursor
             lblStatus.LinkColor = Color.Blue
             lblStatus.LinkBehavior = LinkBehavior.NeverUnderline
@@ -177,7 +178,7 @@ Public Class frmValidateCompanyAddress
             lblStatus.Text = ""
         Catch ex As Exception
             ClearCoordinates()
-            MsgBox("btValidate_Click error: " & ex.Message & vbCrLf & ARM.messages(0).ToString)
+            MsgBox("btValidate_Click error: " & ex.Message & If(ARM IsNot Nothing AndAlso ARM.messages IsNot Nothing AndAlso ARM.messages.Count > 0, vbCrLf & ARM.messages(0).ToString, ""))
             lblStatus.Text = ""
         End Try
         Me.Cursor = Cursors.Default
