@@ -160,6 +160,7 @@ Public Class frmValidateVendorAddress
         Dim addresses As New Avalara.AvaTax.RestClient.AddressResolutionModel
         Try
             ClearValidatedData()
+            AddressButtonSaveValidated.Enabled = False
             Me.Cursor = Cursors.WaitCursor
             lblStatus.LinkColor = Color.Blue
             lblStatus.LinkBehavior = LinkBehavior.NeverUnderline
@@ -247,7 +248,7 @@ Public Class frmValidateVendorAddress
 
         Catch ex As Exception
             ClearCoordinates()
-            MsgBox("btValidate_Click error: " & ex.Message & vbCrLf & addresses.messages(0).ToString)
+            MsgBox("btValidate_Click error: " & ex.Message & vbCrLf & If(addresses.messages IsNot Nothing AndAlso addresses.messages.Count > 0, addresses.messages(0).ToString, ""))
             lblStatus.Text = ""
 
         End Try
