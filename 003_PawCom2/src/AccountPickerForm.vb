@@ -140,7 +140,7 @@ Friend NotInheritable Class AccountPickerForm
         ' returns:  none
         ' ----------------------------------------------------------
 
-        If Me.miLastFoundItem >= 0 Then
+        If Me.miLastFoundItem >= 0 AndAlso Me.lstAccounts.SelectedItems.Count > 0 Then
             ' After a failed search, miLastFoundItem is -1 and the search label text is returned
             ' instead of a list row.
             Me.msAccount = Me.lstAccounts.SelectedItems.Item(0).Text()
@@ -404,6 +404,7 @@ Friend NotInheritable Class AccountPickerForm
         ' ----- get the new expression
         ' ------------------------------
         frm.ShowDialog()
+        frm.Dispose()
 
         ' ----- enable the background buttons
         ' ------------------------------
