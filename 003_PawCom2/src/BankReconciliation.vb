@@ -49,7 +49,10 @@ Public Class BankReconciliation
 		' Clear the record
 		br_Clear(BankNumber)
 		' We have to set the fields whose clear values are non-zero
-		br_SetEndingBalance(BankNumber, EndingBalanceGroupOffset, 0)
+		Dim ArrayIndex As Short
+		For ArrayIndex = 0 To 41
+			br_SetEndingBalance(BankNumber, EndingBalanceGroupOffset + (ArrayIndex * EndingBalanceByteLength), 0)
+		Next ArrayIndex
 		ClearRecord = 0
 	End Function
 	
