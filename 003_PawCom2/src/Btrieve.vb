@@ -124,7 +124,7 @@ Public Class Btrieve
                     intStatus = BtrieveNative.BtrCall(Oper, .PositionBlock, .DataBuffer, 0, nullKey, 0, 0)
 
                     If intStatus = 0 Then
-                        Globals.FileStates(pbIndex).IsOpen = False
+                        Globals.FileStates(pbIndex).IsOpen = True
                     End If
                 End With
             Catch ex As Exception
