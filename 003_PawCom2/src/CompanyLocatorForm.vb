@@ -225,6 +225,7 @@ Friend Class CompanyLocatorForm
             'retrieve all the users
             Dim username() As String
             username = key.GetSubKeyNames
+            key.Close()
             For Each sUser As String In username
                 If sUser.Length >= 9 Then
                     If sUser.Substring(0, 9) = "S-1-5-21-" Then
@@ -237,6 +238,7 @@ Friend Class CompanyLocatorForm
                                 Dim Possies() As String
                                 Dim Possi As String
                                 Possies = key0.GetSubKeyNames
+                                key0.Close()
                                 For Each Possi In Possies
                                     Dim key1 As Microsoft.Win32.RegistryKey
                                     key1 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("_Classes\VirtualStore\Software\Pegasus\Common\SystemSetup\" & sUser & "\" & Possi & "\Network", False)
@@ -302,6 +304,7 @@ Friend Class CompanyLocatorForm
                                             nb = Nothing
                                             ci = Nothing
                                         Next
+                                        key1.Close()
                                     End If
                                 Next
                             End If
@@ -318,6 +321,7 @@ Friend Class CompanyLocatorForm
                             Dim Possie() As String
                             Dim Possi As String
                             Possie = key0.GetSubKeyNames
+                            key0.Close()
                             For Each Possi In Possie
                                 Dim lvSI As String = lname & "\" & Possi & "\Network"
                                 Dim key1 As Microsoft.Win32.RegistryKey
@@ -326,6 +330,7 @@ Friend Class CompanyLocatorForm
                                     Dim Networks() As String
                                     Dim NetworkName As String
                                     Networks = key1.GetSubKeyNames
+                                    key1.Close()
                                     For Each NetworkName In Networks
                                         Dim lvNI As String = lvSI & "\" & NetworkName
                                         Dim key2 As Microsoft.Win32.RegistryKey
@@ -376,6 +381,7 @@ Friend Class CompanyLocatorForm
                                                 nb = Nothing
                                                 ci = Nothing
                                             Next
+                                            key2.Close()
                                         End If
                                     Next
                                 End If
@@ -388,7 +394,7 @@ Friend Class CompanyLocatorForm
             Next
             Dim UnBreakXP() As String
             ' Only the HOMEDRIVE directory itself is searched; its subdirectories are not.
-            UnBreakXP = System.IO.Directory.GetFiles(Environment.GetEnvironmentVariable("HOMEDRIVE"), "UserData.ini")
+            UnBreakXP = System.IO.Directory.GetFiles(Environment.GetEnvironmentVariable("HOMEDRIVE") & System.IO.Path.DirectorySeparatorChar, "UserData.ini")
             Dim p0 As String
             For Each p0 In UnBreakXP
                 oIni = New IniFile(p0)
@@ -598,9 +604,9 @@ Friend Class CompanyLocatorForm
                     no_search = no_search + 1
                     With Me.CompanyList
                         x = .Items.Count
-                        ' Focuses and scrolls to the newest row, which is always the last one.
-                        .Items(x - 1).Focused = True
-                        .Items(x - 1).EnsureVisible()
+                        ' Focuses and scrolls to the newest row.
+                        liCo.Focused = True
+                        liCo.EnsureVisible()
                         .Select()
                     End With
                     If no_search = 1 Then
