@@ -100,7 +100,7 @@ Friend NotInheritable Class CustomerSearchForm
     Private Sub btnSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelect.Click
         ' The returned ID may be typed text rather than a listed ID when the last search found no
         ' row.
-        If (m_intSelected >= 0) Then 'not blank and nothing skipped to
+        If (items IsNot Nothing AndAlso m_intSelected >= 0 AndAlso m_intSelected < items.Length) Then 'not blank and nothing skipped to
             m_strCustomerID = items(m_intSelected).Text
         Else
             m_strCustomerID = lblSearch.Text
@@ -311,6 +311,7 @@ Friend NotInheritable Class CustomerSearchForm
         'pre-set for find as part of the new process
         'use the .1 find routine NOT 1.2.0 version
         findForm.ShowDialog()
+        findForm.Dispose()
         'Enable F6,F8, and Cancel After Form Closes
         '
         btnSelect.Enabled = True
