@@ -40,7 +40,7 @@ Friend Class DateSelectorForm
         If Date1 = #1/1/1900# Then
             CalendarMonth1.TodayDate = Today
         Else
-            CalendarMonth1.TodayDate = Date1
+            CalendarMonth1.SetDate(Date1)
         End If
 
 
