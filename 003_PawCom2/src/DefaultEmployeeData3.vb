@@ -127,17 +127,21 @@ Public Class DefaultEmployeeData3
         Dim cntr As Short
 
         'save defaults
-        For cntr = 0 To 30
-            ' Zeroing comes after BlankRecord, so these doubles hold 0 when the method ends. EE
-            ' slots are 0-based, 0 to 30.
-            Call PutDouble(DataIndex, i_EEBase + IEEAmount + (cntr * EEFIELDS), 0)
-        Next cntr
+        If i_EEBase >= 0 AndAlso IEEAmount >= 0 Then
+            For cntr = 0 To 30
+                ' Zeroing comes after BlankRecord, so these doubles hold 0 when the method ends. EE
+                ' slots are 0-based, 0 to 30.
+                Call PutDouble(DataIndex, i_EEBase + IEEAmount + (cntr * EEFIELDS), 0)
+            Next cntr
+        End If
 
         ' ER slots are addressed raw here, 0 to 9, while ERAmount takes 1 to 10; slot 0 is
         ' ERAmount(1).
-        For cntr = 0 To 9
-            Call PutDouble(DataIndex, i_ERBase + IERAmount + (cntr * ERFIELDS), 0)
-        Next cntr
+        If i_ERBase >= 0 AndAlso IERAmount >= 0 Then
+            For cntr = 0 To 9
+                Call PutDouble(DataIndex, i_ERBase + IERAmount + (cntr * ERFIELDS), 0)
+            Next cntr
+        End If
     End Function
     ' PAYROLL properties
     Public Property CustomFieldEnabled(ByVal Index As Short) As Boolean
@@ -228,7 +232,7 @@ Public Class DefaultEmployeeData3
             Dim x As Short
             Dim i As Short
 
-            If i_EEBase < 0 Then
+            If i_EEBase < 0 OrElse IEEAmount < 0 Then
                 Return 0
             End If
 
@@ -244,7 +248,7 @@ Public Class DefaultEmployeeData3
             Dim x As Short
             Dim i As Short
 
-            If i_EEBase >= 0 Then
+            If i_EEBase >= 0 AndAlso IEEAmount >= 0 Then
                 i = GetIndex(0, 30, Index)
                 x = i * EEFIELDS
 
@@ -681,6 +685,10 @@ Public Class DefaultEmployeeData3
         Get
             Dim i As Short
 
+            If i_EmployeeStatus < 0 Then
+                Return String.Empty
+            End If
+
             i = GetIndex(1, 10, Index)
 
             ' Ten fixed 51-byte strings, Index 1 to 10; Index 4 starts 153 bytes in.
@@ -690,9 +698,11 @@ Public Class DefaultEmployeeData3
         Set(ByVal New_EmployeeStatus As String)
             Dim i As Short
 
-            i = GetIndex(1, 10, Index)
+            If i_EmployeeStatus >= 0 Then
+                i = GetIndex(1, 10, Index)
 
-            PutString(DataIndex, i_EmployeeStatus + ((i - 1) * 51), New_EmployeeStatus, 51)
+                PutString(DataIndex, i_EmployeeStatus + ((i - 1) * 51), New_EmployeeStatus, 51)
+            End If
 
         End Set
     End Property
@@ -1668,7 +1678,7 @@ Public Class DefaultEmployeeData3
             IERRun = 55
             IEREAIndex = 56
             IERCategory = -1
-            IEESubcategory = -1
+            IERSubcategory = -1
             IERSequence = -1
             IERStatus = -1
             IERRelatedField = -1
@@ -1707,7 +1717,7 @@ Public Class DefaultEmployeeData3
             IERRun = 41
             IEREAIndex = 42
             IERCategory = -1
-            IEESubcategory = -1
+            IERSubcategory = -1
             IERSequence = -1
             IERStatus = -1
             IERRelatedField = -1
@@ -1747,7 +1757,7 @@ Public Class DefaultEmployeeData3
             IERRun = 53
             IEREAIndex = 54
             IERCategory = -1
-            IEESubcategory = -1
+            IERSubcategory = -1
             IERSequence = -1
             IERStatus = -1
             IERRelatedField = -1
