@@ -70,7 +70,7 @@ Partial Class EmployeeLookupForm
     Private Sub OkButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OkButton.Click
         ' A negative index means no row matched, so the search text in the label is returned as
         ' the ID.
-        If CollectionIndex >= 0 Then
+        If CollectionIndex >= 0 AndAlso EmployeeListLVI IsNot Nothing AndAlso CollectionIndex < EmployeeListLVI.Length Then
             EmployeeID = EmployeeListLVI(CollectionIndex).Text
         Else
             EmployeeID = SearchLabel.Text
