@@ -86,8 +86,9 @@ Public Class Employees
 		Next
 
 		' These records exist only before version 19; from version 19 BucketOffsets sets ofsEECalc
-		' and ofsERCalc to -1.
-		If (m_FileVersion < 19) Then
+		' and ofsERCalc to -1. Before version 13 they hold no amount: eeOfsAmount and erOfsAmount
+		' are -1.
+		If (m_FileVersion >= 13 AndAlso m_FileVersion < 19) Then
 			For i As Short = 0 To 30
 				SetNumeric(m_FileNumber, ofsEECalc + (i * eeRecordSize) + eeOfsAmount, 0)
 			Next
@@ -1072,11 +1073,7 @@ Public Class Employees
 			End If
 
 			Dim idx As Short = 0
-			If (m_FileVersion < 14) Then
-				idx = GetFieldIndex(1, 10, Index) - 1
-			Else
-				idx = GetFieldIndex(0, 10, Index) - 1
-			End If
+			idx = GetFieldIndex(1, 10, Index) - 1
 
 			Return GetBooleanField(m_FileNumber, (ofsERCalc + (idx * erRecordSize)) + erOfsCalcOn)
 		End Get
@@ -1086,11 +1083,7 @@ Public Class Employees
 			End If
 
 			Dim idx As Short = 0
-			If (m_FileVersion < 14) Then
-				idx = GetFieldIndex(1, 10, Index) - 1
-			Else
-				idx = GetFieldIndex(0, 10, Index) - 1
-			End If
+			idx = GetFieldIndex(1, 10, Index) - 1
 
 			SetBooleanField(m_FileNumber, (ofsERCalc + (idx * erRecordSize)) + erOfsCalcOn, value)
 		End Set
