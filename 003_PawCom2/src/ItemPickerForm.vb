@@ -9,7 +9,7 @@ Friend NotInheritable Class ItemPickerForm
     '----------------------------------------------------------------------------
     Private bt As New PublicDefinitions.BtrieveStatus
     Private ptf As New PublicDefinitions.DataFileNames
-    Private m_items() As ListViewItem
+    Private m_items() As ListViewItem = New ListViewItem() {}
     Private m_selValue As String = String.Empty
     Private m_restoreValue As Boolean = False
     Private m_Left As Integer = 0
@@ -232,7 +232,7 @@ Friend NotInheritable Class ItemPickerForm
     '----------------------------------------------------------------------------
     Private Sub cmdOKPress(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OkButton.Click
         ' After a failed search the index is -1, and whatever was typed becomes the result.
-        If m_LastSelectedIndex >= 0 Then
+        If m_LastSelectedIndex >= 0 AndAlso m_LastSelectedIndex < m_items.Length Then
             m_selValue = m_items(m_LastSelectedIndex).Text
         Else
             m_selValue = SearchLabel.Text
