@@ -78,7 +78,7 @@ Partial Friend Class JobTreeForm
 
         Catch ex As Exception
             ' Any failure is raised as vbObjectError + 1, carrying the passed coordinates.
-            Err.Raise(vbObjectError + 1, "Addendum Picklist: Set Window Position Failed, Passed: " & Int_XPos & ", " & Int_Ypos & " Error: " & ex.Message)
+            Err.Raise(vbObjectError + 1, , "Addendum Picklist: Set Window Position Failed, Passed: " & Int_XPos & ", " & Int_Ypos & " Error: " & ex.Message)
         End Try
 
     End Sub
