@@ -66,7 +66,7 @@ Public Class SelectLineItem
         Catch ex As Exception
             ' The COM caller receives error vbObjectError + 1, with the exception text after the
             ' resolved prefix.
-            Err.Raise(vbObjectError + 1, StringResolver.GetString(1733376866) & ex.Message)
+            Err.Raise(vbObjectError + 1, , StringResolver.GetString(1733376866) & ex.Message)
             ShowDialog = False
         End Try
 
