@@ -66,7 +66,7 @@ Public Class SelectSalesRep
         Catch ex As Exception
             ' The COM caller sees error vbObjectError + 1, with the exception message after the
             ' resolved prefix.
-            Err.Raise(vbObjectError + 1, StringResolver.GetString(1733376169) & ex.Message)
+            Err.Raise(vbObjectError + 1, , StringResolver.GetString(1733376169) & ex.Message)
             ShowDialog = False
         End Try
 
