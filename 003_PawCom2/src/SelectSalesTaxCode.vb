@@ -66,7 +66,7 @@ Public Class SelectSalesTaxCode
         Catch ex As Exception
             ' The failure reaches the COM caller as vbObjectError + 1, with the exception text
             ' appended to the resolved prefix.
-            Err.Raise(vbObjectError + 1, StringResolver.GetString(1733376236) & ex.Message)
+            Err.Raise(vbObjectError + 1, , StringResolver.GetString(1733376236) & ex.Message)
             ShowDialog = False
         End Try
 
