@@ -171,6 +171,7 @@ Public Class WorkTicket
 
 			' change logical index to record index
 			vIndex = vmi(1, 300, Index) - 1
+			If pbComponentPOCreated < 0 Then Return False
 			Return vGetB(pbN, pbBaseOffLocal + pbComponentPOCreated + (vIndex * pbComponentRecordSize))
 		End Get
 		Set(ByVal Value As Boolean)
@@ -178,6 +179,7 @@ Public Class WorkTicket
 
 			' change logical index to record index
 			vIndex = vmi(1, 300, Index) - 1
+			If pbComponentPOCreated < 0 Then Exit Property
 			Call vPutB(pbN, pbBaseOffLocal + pbComponentPOCreated + (vIndex * pbComponentRecordSize), Value)
 		End Set
 	End Property
