@@ -167,6 +167,7 @@ Public Class frmValidateCustomerAddress
             ' Old results are cleared first so a failed call never leaves a previous address on
             ' screen.
             ClearValidatedData()
+            AddressButtonSaveValidated.Enabled = False
 
             Me.Cursor = Cursors.WaitCursor
             lblStatus.LinkColor = Color.Blue
@@ -267,7 +268,7 @@ Public Class frmValidateCustomerAddress
             lblStatus.Text = ""
         Catch ex As Exception
             ClearCoordinates()
-            MsgBox("btValidate_Click error: " & ex.Message & vbCrLf & "" & foundValidatedAddresses.messages(0).ToString)
+            MsgBox("btValidate_Click error: " & ex.Message & If(foundValidatedAddresses IsNot Nothing AndAlso foundValidatedAddresses.messages IsNot Nothing AndAlso foundValidatedAddresses.messages.Count > 0, vbCrLf & foundValidatedAddresses.messages(0).ToString, ""))
             lblStatus.Text = ""
         End Try
 
