@@ -127,7 +127,7 @@ Friend NotInheritable Class AccountPickerForm
 
         Catch ex As Exception
             ' The message carries the requested coordinates along with the original error.
-            Err.Raise(vbObjectError + 1, ("SetLocation[" & t & "," & l & "]" & ex.Message))
+            Err.Raise(vbObjectError + 1, , ("SetLocation[" & t & "," & l & "]" & ex.Message))
 
         End Try
     End Sub
@@ -184,7 +184,7 @@ Friend NotInheritable Class AccountPickerForm
             ' The file path is the master directory joined directly to the chart file name.
             iResp = cZ.btOpen((Me.msMasterDir & pt.Chart), -2)
         Catch ex As Exception
-            Err.Raise(vbObjectError + 1, ("frmPickAccount::Load" & ex.Message))
+            Err.Raise(vbObjectError + 1, , ("frmPickAccount::Load" & ex.Message))
             cZ = Nothing
             Return
         End Try

@@ -85,7 +85,7 @@ Friend NotInheritable Class CustomerSearchForm
             ' still takes effect.
             Me.Location = New System.Drawing.Point(m_nXPos, m_nYPos)
         Catch ex As Exception
-            Err.Raise(vbObjectError + 1, ".Location() - Error Processing" & "X = " & x & " Y = " & y _
+            Err.Raise(vbObjectError + 1, , ".Location() - Error Processing" & "X = " & x & " Y = " & y _
                 & vbCrLf & ex.Message)
         End Try
     End Sub
@@ -389,7 +389,7 @@ Friend NotInheritable Class CustomerSearchForm
                         lstCustomers.Items(nSelect).Focused = True
                         m_intSelected = nSelect
                     Catch ex As Exception
-                        Err.Raise(vbObjectError + 1, "Problem setting selected items, list view.  " & ex.Message)
+                        Err.Raise(vbObjectError + 1, , "Problem setting selected items, list view.  " & ex.Message)
                     End Try
                     Exit For
                 Else

@@ -26,7 +26,7 @@ Friend Class DateSelectorForm
             myTop = Y
             Me.Location = New Point(myLeft, myTop)
         Catch ex As Exception
-            Err.Raise(vbObjectError + 1, _
+            Err.Raise(vbObjectError + 1, , _
                "Failure setting Location: X=" & X & " Y=" & Y _
                & " -" & ex.Message)
         End Try

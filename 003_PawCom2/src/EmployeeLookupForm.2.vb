@@ -63,7 +63,7 @@ Partial Class EmployeeLookupForm
             ResultTop = Temp_Top
             Location = New Point(ResultLeft, ResultTop)
         Catch ex As Exception
-            Err.Raise(vbObjectError + 1, "There was a problem while setting results for popup Form (" & Temp_Left & ", " & Temp_Top & "): " & ex.Message)
+            Err.Raise(vbObjectError + 1, , "There was a problem while setting results for popup Form (" & Temp_Left & ", " & Temp_Top & "): " & ex.Message)
         End Try
     End Sub
 
@@ -278,7 +278,7 @@ Partial Class EmployeeLookupForm
                         EmployeeList.Items(ListTemp).Focused = True
                         CollectionIndex = ListTemp
                     Catch ex As Exception
-                        Err.Raise(vbObjectError + 1, "There was an error while selecting values from the existing list" & ex.Message)
+                        Err.Raise(vbObjectError + 1, , "There was an error while selecting values from the existing list" & ex.Message)
                     End Try
                     Exit For
                 Else

@@ -73,7 +73,7 @@ Friend NotInheritable Class ItemPickerForm
             ' The values are also stored because Load sets the location again from them.
             Me.Location = New System.Drawing.Point(m_Left, m_Top)
         Catch ex As Exception
-            Err.Raise(vbObjectError + 1, "Method: setFormPosition (" & CStr(varLeft) & "," & CStr(varTop) & "):" & ex.Message)
+            Err.Raise(vbObjectError + 1, , "Method: setFormPosition (" & CStr(varLeft) & "," & CStr(varTop) & "):" & ex.Message)
         End Try
     End Sub
 #End Region
@@ -363,7 +363,7 @@ Friend NotInheritable Class ItemPickerForm
                         ItemListView.Items.Item(i).Focused = True
                         m_LastSelectedIndex = i
                     Catch ex As Exception
-                        Err.Raise(vbObjectError + 1, "Error: " & ex.Message)
+                        Err.Raise(vbObjectError + 1, , "Error: " & ex.Message)
                     End Try
                     Exit For
                 Else

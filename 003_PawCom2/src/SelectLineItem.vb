@@ -82,7 +82,7 @@ Public Class SelectLineItem
         Catch ex As Exception
             ' The message includes the requested left and top, so the caller can see which
             ' coordinates failed.
-            Err.Raise(vbObjectError + 1, StringResolver.GetString(1733376839) & left & StringResolver.GetString(1733376527) & top & StringResolver.GetString(1733376535) & ex.Message)
+            Err.Raise(vbObjectError + 1, , StringResolver.GetString(1733376839) & left & StringResolver.GetString(1733376527) & top & StringResolver.GetString(1733376535) & ex.Message)
         End Try
     End Sub
 

@@ -82,7 +82,7 @@ Public Class SelectSalesRep
         Catch ex As Exception
             ' The requested left and top appear in the message so that a failed placement can be
             ' traced.
-            Err.Raise(vbObjectError + 1, StringResolver.GetString(1733376138) & left & StringResolver.GetString(1733376527) & top & StringResolver.GetString(1733376535) & ex.Message)
+            Err.Raise(vbObjectError + 1, , StringResolver.GetString(1733376138) & left & StringResolver.GetString(1733376527) & top & StringResolver.GetString(1733376535) & ex.Message)
         End Try
     End Sub
 

@@ -81,7 +81,7 @@ Public Class SelectSalesTaxCode
             mFrm.SetFormLocation(left, top)
         Catch ex As Exception
             ' The caller's left and top are included in the error text.
-            Err.Raise(vbObjectError + 1, StringResolver.GetString(1733376213) & left & StringResolver.GetString(1733376527) & top & StringResolver.GetString(1733376535) & ex.Message)
+            Err.Raise(vbObjectError + 1, , StringResolver.GetString(1733376213) & left & StringResolver.GetString(1733376527) & top & StringResolver.GetString(1733376535) & ex.Message)
         End Try
     End Sub
 

@@ -66,7 +66,7 @@ Public Class SelectVendor
         Catch ex As Exception
             ' The COM caller gets error vbObjectError + 1, with the exception message after the
             ' resolved prefix.
-            Err.Raise(vbObjectError + 1, StringResolver.GetString(1733376608) & ex.Message)
+            Err.Raise(vbObjectError + 1, , StringResolver.GetString(1733376608) & ex.Message)
             ShowDialog = False
         End Try
 
@@ -81,7 +81,7 @@ Public Class SelectVendor
             mFrm.SetFormLocation(left, top)
         Catch ex As Exception
             ' The message names the left and top that could not be applied.
-            Err.Raise(vbObjectError + 1, StringResolver.GetString(1733376581) & left & StringResolver.GetString(1733376527) & top & StringResolver.GetString(1733376535) & ex.Message)
+            Err.Raise(vbObjectError + 1, , StringResolver.GetString(1733376581) & left & StringResolver.GetString(1733376527) & top & StringResolver.GetString(1733376535) & ex.Message)
         End Try
     End Sub
 
