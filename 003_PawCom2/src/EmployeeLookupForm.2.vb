@@ -209,6 +209,7 @@ Partial Class EmployeeLookupForm
         CancelButton.Enabled = False
         FindButton.Enabled = False
         Find_frm.ShowDialog()
+        Find_frm.Dispose()
         OkButton.Enabled = True
         CancelButton.Enabled = True
         FindButton.Enabled = True

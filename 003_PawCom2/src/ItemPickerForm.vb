@@ -189,6 +189,7 @@ Friend NotInheritable Class ItemPickerForm
         'Show the find dialog
         '''''''
         oForm.ShowDialog()
+        oForm.Dispose()
 
         Me.OkButton.Enabled = True
         Me.CancelButton.Enabled = True
