@@ -55,8 +55,11 @@ Public Class frmSelectPeachtreeDatabase
                         If folder.LastIndexOf("\"c) > 0 Then folder = folder.Remove(folder.LastIndexOf("\"c))
                         If IsListed(folder) = False AndAlso AddFoundCompany(folder) Then found += 1
                     Next
+                    entryKey.Close()
                 Next
+                historyKey.Close()
             Next
+            versionKey.Close()
         End If
         lblAdditional.Text = "Additional Companies Found: " & found
         lblAdditional.Visible = True
