@@ -98,6 +98,45 @@ Public Class TransactionTests
         Assert.Equal({"1003 Cancelled"}, left)
     End Sub
 
+    ''' <summary>A line the service sends with its optional numbers empty still gets its row.</summary>
+    <Fact>
+    Public Sub TransactionLinesListALineWithEmptyOptionalFields()
+        Dim rows As Integer
+        [When](Of frmTransactionLines)(Sub(f)
+                                           rows = f.lvLines.Items.Count
+                                           f.Close()
+                                       End Sub)
+        Run(Function() New frmTransactionLines(New List(Of TransactionLineModel) From {New TransactionLineModel With {.id = 7, .lineNumber = "1", .tax = 1.3D}}))
+        Assert.Equal(1, rows)
+        Assert.Empty(Messages)
+    End Sub
+
+    ''' <summary>
+    ''' A row with no item after an item row takes the default code, not the code mapped to that
+    ''' item.
+    ''' </summary>
+    <Fact>
+    Public Sub ALineWithoutAnItemTakesTheDefaultTaxCode()
+        Settings(CompanyFolder:=books.Folder, CompanyCode:="BELLWOOD")
+        ReDim gblItemTaxCodes(0)
+        gblItemTaxCodes(0).ItemID = "I7"
+        gblItemTaxCodes(0).TaxCode = "BW-TOOLS"
+        gblNumberOfItemTaxCodeRecords = 1
+        Dim codes As String() = Nothing
+        Licensed(Sub()
+                     books.Put("LINEITEM.DAT", New PawCom2.LineItems, Sub(i)
+                                                                         i.ItemID = "I7"
+                                                                         i.Index = 7
+                                                                     End Sub)
+                     books.Put("JRNLROW.DAT", New PawCom2.JrnlRow, Sub(r)
+                                                                      books.Row(6, 1, 0, -30, 0, "Widget").Invoke(r)
+                                                                      r.ItemIndex = 7
+                                                                  End Sub, books.Row(6, 2, 0, -5, 0, "Handling"))
+                     codes = New AccountingSoftwareRoutines().GetTransactionLines(6).Select(Function(l) l.taxCode).ToArray
+                 End Sub)
+        Assert.Equal({"BW-TOOLS", "O0000000"}, codes)
+    End Sub
+
     <Fact>
     Public Sub AChangeToTheJournalComputesItsNewDocument()
         Settings(CompanyFolder:=books.Folder, CompanyCode:="BELLWOOD")

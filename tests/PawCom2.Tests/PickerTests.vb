@@ -257,6 +257,23 @@ Public Class PickerTests
                  End Sub)
     End Sub
 
+    ''' <summary>On a company with no records, OK in a list picker hands back the empty search text.</summary>
+    <Fact>
+    Public Sub ListPickersOnAnEmptyCompanyHandBackTheSearchText()
+        Dim empty As String = NewFolder()
+        AccountingProgram.Company.Create(empty)
+        Licensed(Sub()
+                     Using a As New SelectAccount, c As New SelectCustomer, e As New SelectEmployee, i As New SelectLineItem
+                         Drive(Of AccountPickerForm)(Function() a.ShowDialog(empty & "\"), Sub(f) f.btnSelect.PerformClick())
+                         Drive(Of CustomerSearchForm)(Function() c.ShowDialog(empty & "\"), Sub(f) f.btnSelect.PerformClick())
+                         Drive(Of EmployeeLookupForm)(Function() e.ShowDialog(empty & "\"), Sub(f) f.OkButton.PerformClick())
+                         Drive(Of ItemPickerForm)(Function() i.ShowDialog(empty & "\"), Sub(f) f.OkButton.PerformClick())
+                         Assert.Equal({"", "", "", ""}, {a.AccountID, c.CustomerID, e.EmployeeID, i.ItemID})
+                     End Using
+                 End Sub)
+        Directory.Delete(empty, True)
+    End Sub
+
     <Fact>
     Public Sub SelectDateHandsBackThePickedDate()
         Using p As New SelectDate
