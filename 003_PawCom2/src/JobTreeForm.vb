@@ -14,7 +14,7 @@ Partial Friend Class JobTreeForm
 
     Private FoundRecord_Cost As Integer = 0
 
-    Private Is_IncludeInactiveJobsComplete As Boolean = False                                                ' Initialize to "NO".
+    Private Is_ExcludeInactiveJobs As Boolean = False                                                ' Initialize to "NO".
 
     Private int_XLocation As Integer = 0
     Private int_YLocation As Integer = 0
@@ -49,12 +49,12 @@ Partial Friend Class JobTreeForm
         FoundRecord_Cost = value
     End Sub
 
-    Public Function GetShowInactive() As Boolean
-        Return Is_IncludeInactiveJobsComplete
+    Public Function GetExcludeInactive() As Boolean
+        Return Is_ExcludeInactiveJobs
     End Function
 
-    Public Sub SetShowInactive(ByVal value As Boolean)
-        Is_IncludeInactiveJobsComplete = value
+    Public Sub SetExcludeInactive(ByVal value As Boolean)
+        Is_ExcludeInactiveJobs = value
     End Sub
 
     ' Found Record Number for the Job
@@ -192,7 +192,7 @@ Partial Friend Class JobTreeForm
         Int_Level1 = 0
         Do While HomeStatus = DBInfo.OK
             ' Filtering check for inactive jobs.
-            If Not (GetShowInactive() And btrv_Job_Data.Inactive) Then
+            If Not (GetExcludeInactive() And btrv_Job_Data.Inactive) Then
                 Int_Level1 = Int_Level1 + 1
                 ' A job node's tag is the job Index alone, which Clear_NodeTagValues reads as that
                 ' job with phase and cost 0.
@@ -227,7 +227,7 @@ Partial Friend Class JobTreeForm
                     Int_Level2 = 0
                     Do While HomeStatus = DBInfo.OK
                         ' Filtering check for inactive phases.
-                        If Not (GetShowInactive() And btrv_Phase_Data.Inactive) Then
+                        If Not (GetExcludeInactive() And btrv_Phase_Data.Inactive) Then
                             Int_Level2 = Int_Level2 + 1
                             ' Tags are built as "job|phase|cost" so Clear_NodeTagValues can read
                             ' them by position, e.g. "12|3" is job 12, phase 3.
@@ -245,7 +245,7 @@ Partial Friend Class JobTreeForm
                                 HomeStatus = btrv_CostID.btStepFirst(0)
                                 Do While HomeStatus = DBInfo.OK
                                     ' Filtering check for inactive cost codes.
-                                    If Not (GetShowInactive() And btrv_CostID_Data.Inactive) Then
+                                    If Not (GetExcludeInactive() And btrv_CostID_Data.Inactive) Then
                                         Dim newcostnode As New TreeNode
                                         newcostnode.Tag = btrv_Job_Data.Index & "|" & btrv_Phase_Data.Index & "|" & btrv_CostID_Data.Index
                                         newcostnode.Text = btrv_CostID_Data.CostID.PadRight(21) & btrv_CostID_Data.Description

@@ -94,10 +94,10 @@ Public Class SelectJob
 
     Public Property ExcludeInactive() As Boolean
         Get
-            Return frmSelJob.GetShowInactive()
+            Return frmSelJob.GetExcludeInactive()
         End Get
         Set(ByVal Value As Boolean)
-            frmSelJob.SetShowInactive(Value)
+            frmSelJob.SetExcludeInactive(Value)
         End Set
     End Property
 
