@@ -216,10 +216,10 @@ Public Class frmSelectSage50Company
         If mCompanyPath.EndsWith("\") Then
             cnt2 -= 1
         End If
-        For Each foo As String In outer
+        For Each pathPart As String In outer
             'Find string portion of comPath that matches leftmost directory node
             If cnt = 1 Then
-                If foo.ToUpper & "\" <> mDrive.ToUpper Then
+                If pathPart.ToUpper & "\" <> mDrive.ToUpper Then
                     'Drive name doesn't match currently displayed drive
                     tvDirectories.SelectedNode = node
                     Exit For
@@ -229,7 +229,7 @@ Public Class frmSelectSage50Company
                 For Each tnode As TreeNode In nodePath.Nodes
                     ' The match ignores case, so a path segment whose case differs from the
                     ' directory name still matches it.
-                    If String.Equals(tnode.Text, foo, StringComparison.OrdinalIgnoreCase) Then
+                    If String.Equals(tnode.Text, pathPart, StringComparison.OrdinalIgnoreCase) Then
                         nodePath = tnode
                         mCompanyPath = nodePath.FullPath
                         ' Only intermediate nodes are expanded; the last matched node stays
@@ -258,7 +258,7 @@ Public Class frmSelectSage50Company
             ElseIf cnt = cnt2 Then
                 tbPath.Text = nodePath.FullPath
                 If IsCompanyPath Then
-                    mCompanyFolderName = foo
+                    mCompanyFolderName = pathPart
                 Else
                     mCompanyFolderPath = nodePath.FullPath
                 End If

@@ -235,13 +235,13 @@ Friend Class CompanyLocatorForm
                             Dim key0 As Microsoft.Win32.RegistryKey
                             key0 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("_Classes\VirtualStore\Software\Pegasus\Common\SystemSetup\" & sUser, False)
                             If Not key0 Is Nothing Then
-                                Dim Possies() As String
-                                Dim Possi As String
-                                Possies = key0.GetSubKeyNames
+                                Dim SetupKeys() As String
+                                Dim SetupKey As String
+                                SetupKeys = key0.GetSubKeyNames
                                 key0.Close()
-                                For Each Possi In Possies
+                                For Each SetupKey In SetupKeys
                                     Dim key1 As Microsoft.Win32.RegistryKey
-                                    key1 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("_Classes\VirtualStore\Software\Pegasus\Common\SystemSetup\" & sUser & "\" & Possi & "\Network", False)
+                                    key1 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("_Classes\VirtualStore\Software\Pegasus\Common\SystemSetup\" & sUser & "\" & SetupKey & "\Network", False)
                                     If Not key1 Is Nothing Then
                                         Dim SystemSetups() As String
                                         Dim SystemSetup As String
@@ -318,12 +318,12 @@ Friend Class CompanyLocatorForm
                         Dim key0 As Microsoft.Win32.RegistryKey
                         key0 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(lname, False)
                         If Not key0 Is Nothing Then
-                            Dim Possie() As String
-                            Dim Possi As String
-                            Possie = key0.GetSubKeyNames
+                            Dim SetupKeys() As String
+                            Dim SetupKey As String
+                            SetupKeys = key0.GetSubKeyNames
                             key0.Close()
-                            For Each Possi In Possie
-                                Dim lvSI As String = lname & "\" & Possi & "\Network"
+                            For Each SetupKey In SetupKeys
+                                Dim lvSI As String = lname & "\" & SetupKey & "\Network"
                                 Dim key1 As Microsoft.Win32.RegistryKey
                                 key1 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(lvSI, False)
                                 If Not key1 Is Nothing Then
@@ -392,11 +392,11 @@ Friend Class CompanyLocatorForm
                     End Try
                 End If
             Next
-            Dim UnBreakXP() As String
+            Dim UserDataFiles() As String
             ' Only the HOMEDRIVE directory itself is searched; its subdirectories are not.
-            UnBreakXP = System.IO.Directory.GetFiles(Environment.GetEnvironmentVariable("HOMEDRIVE") & System.IO.Path.DirectorySeparatorChar, "UserData.ini")
+            UserDataFiles = System.IO.Directory.GetFiles(Environment.GetEnvironmentVariable("HOMEDRIVE") & System.IO.Path.DirectorySeparatorChar, "UserData.ini")
             Dim p0 As String
-            For Each p0 In UnBreakXP
+            For Each p0 In UserDataFiles
                 oIni = New IniFile(p0)
                 ' Reads CompanyID0 to CompanyID9 and stops at the first empty entry. These paths
                 ' are used as written, without being turned into full paths.
