@@ -158,12 +158,12 @@ Public Class frmShowServerRecords
                     Dim x As ListViewItem
                     Dim xType As Integer
 
-                    ' referenceCode is read as colon-separated fields whose first field must
-                    ' convert with CInt, or the loop throws. For example "2:X:INV100" puts INV100
-                    ' in the first column, while fewer than three fields show the document type
-                    ' instead.
-                    refCodeArray = .referenceCode.Split(":")
-                    xType = CInt(refCodeArray(0))
+                    ' referenceCode is read as colon-separated fields; a record made elsewhere may
+                    ' have none, or a first field that is no number (xType then stays 0). For
+                    ' example "2:X:INV100" puts INV100 in the first column, while fewer than three
+                    ' fields show the document type instead.
+                    refCodeArray = If(.referenceCode, "").Split(":")
+                    Integer.TryParse(refCodeArray(0), xType)
                     If refCodeArray.Count >= 3 Then
                         x = New ListViewItem(refCodeArray(2).ToString) 'show invoice number only
                     Else
@@ -298,9 +298,9 @@ Public Class frmShowServerRecords
         ' return a result based on the comparison of reference code
 
         If AvataxRefCode = AccountingRefCode Then
-            ' Identical reference codes return False. Only equal code, type and date with a
-            ' different reference code count as a match.
-            Return False
+            ' Identical reference codes are the same document. A different one still matches: the
+            ' service's carries the customer ID where the books' carries the customer index.
+            Return True
         End If
 
         Return True

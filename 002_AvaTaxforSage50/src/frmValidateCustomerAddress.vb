@@ -333,6 +333,7 @@ Public Class frmValidateCustomerAddress
     End Sub
 
     Private Sub AddressButtonSaveUnvalidated_Click(sender As Object, e As EventArgs) Handles AddressButtonSaveUnvalidated.Click
+        If lvCustomer.SelectedItems.Count = 0 Then Exit Sub
         Dim CustomerIndex As Integer = lvCustomer.SelectedItems(0).Text
         Dim AddressTypeIndex As Integer = cbAddressType.SelectedIndex
         ' Values come from the editable text boxes, so any user edits are saved without
@@ -356,6 +357,7 @@ Public Class frmValidateCustomerAddress
     End Sub
 
     Private Sub AddressButtonSaveValidated_Click(sender As Object, e As EventArgs) Handles AddressButtonSaveValidated.Click
+        If lvCustomer.SelectedItems.Count = 0 Then Exit Sub
         Dim CustomerIndex As Integer = lvCustomer.SelectedItems(0).Text
         Dim AddressTypeIndex As Integer = cbAddressType.SelectedIndex
         ' The labels hold the resolved address as displayed, including the carried-over tax code.

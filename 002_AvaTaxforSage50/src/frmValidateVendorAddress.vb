@@ -321,6 +321,7 @@ Public Class frmValidateVendorAddress
     ''' </summary>
     Private Sub AddressButtonSaveUnvalidated_Click(sender As Object, e As EventArgs) Handles AddressButtonSaveUnvalidated.Click
         'Update the Vendor address in Sage50 with the client data
+        If lvVendor.SelectedItems.Count = 0 Then Exit Sub
         Dim vendorindex As Int32 = CType(lvVendor.SelectedItems(0).Text, Int32)
         Dim addresstype = cbAddressType.SelectedIndex
         With myVendorAddresses(myAddressIndex)
@@ -345,6 +346,7 @@ Public Class frmValidateVendorAddress
 
     Private Sub AddressButtonSaveValidated_Click(sender As Object, e As EventArgs) Handles AddressButtonSaveValidated.Click
         'Update the Vendor address in Sage50 with the validated data
+        If lvVendor.SelectedItems.Count = 0 Then Exit Sub
         Dim vendorindex As Int32 = CType(lvVendor.SelectedItems(0).Text, Int32)
         Dim addresstype As Int32 = cbAddressType.SelectedIndex
         With myVendorAddresses(myAddressIndex)

@@ -158,8 +158,8 @@ Public NotInheritable Class Encryption
         providerType = 24UI
       End If
       If Not BtrieveNative.CryptAcquireContext(providerHandle, containerName, providerName, providerType, 0UI) Then
-        errorCode = CUInt(Marshal.GetLastWin32Error())
-        Const keysetMissingError As UInt64 = 18446744071562657814UL
+        errorCode = CUInt(Marshal.GetLastWin32Error() And &HFFFFFFFFL)
+        Const keysetMissingError As UInt32 = 2148073494UI
         If keysetMissingError <> errorCode Then
           Throw New Cryptography.CryptographicException(String.Format(StringResolver.GetString(1733380653), errorCode.ToString(StringResolver.GetString(1733380784))))
         End If

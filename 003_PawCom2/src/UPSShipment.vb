@@ -1061,7 +1061,9 @@ Public Class UPSShipment
 
             _ContactPhone = 921
 
-            _HasInvoiceLineTotal = 909
+            ' The flag sits 4 before InvoiceLineTotal, as IsCOD does before CODAmount, and past
+            ' ContactPhone (921 + 21 = 942).
+            _HasInvoiceLineTotal = 945
             ' 949 + 20 = 969 for NumberOfPackages, and 969 + 4 = 973 where the package slots
             ' begin.
             _InvoiceLineTotal = 949

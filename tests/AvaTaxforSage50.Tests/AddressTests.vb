@@ -71,12 +71,16 @@ Public Class AddressTests
                                                   saveable = f.AddressButtonSaveValidated.Enabled
                                                   f.cbAddressType.SelectedIndex = 0
                                                   Raise(f.AddressButtonSaveValidated, "Click")
+                                                  ' With the customer unselected both saves do nothing.
+                                                  f.lvCustomer.SelectedItems.Clear()
+                                                  Raise(f.AddressButtonSaveValidated, "Click")
+                                                  Raise(f.AddressButtonSaveUnvalidated, "Click")
                                                   f.Close()
                                               End Sub)
         Licensed(Sub() Run(Function() New formConfiguration))
         Assert.Equal("The region 'ZZ' is not known to the service.", status)
         Assert.False(saveable)
-        Assert.Contains("Sage50 Address updated successfully.", Messages)
+        Assert.Single(Messages, "Sage50 Address updated successfully.")
         Dim fields As String = "Name,AddressLine1,City,State,ZIP,Country,TaxCode"
         Assert.Equal("Bellwood Hardware|450 pine st|seattle|WA|98104|US|AVATAX", Stored("ADDRESS.DAT", New PawCom2.Addresses, fields, 2, 1, 0))
         Assert.Equal("Dock 9|1 pier rd|nowhere|zz|00001||", Stored("ADDRESS.DAT", New PawCom2.Addresses, fields, 2, 1, 1))
@@ -99,10 +103,13 @@ Public Class AddressTests
                                                 ClickRow(f.lvVendor, "1")
                                                 Raise(f.btnValidate, "Click")
                                                 Raise(f.AddressButtonSaveValidated, "Click")
+                                                f.lvVendor.SelectedItems.Clear()
+                                                Raise(f.AddressButtonSaveValidated, "Click")
+                                                Raise(f.AddressButtonSaveUnvalidated, "Click")
                                                 f.Close()
                                             End Sub)
         Licensed(Sub() Run(Function() New formConfiguration))
-        Assert.Contains("Sage50 Address updated successfully.", Messages)
+        Assert.Single(Messages, "Sage50 Address updated successfully.")
         Assert.Equal("Harbor Supply|88 dock rd|portland|OR|97201", Stored("ADDRESS.DAT", New PawCom2.Addresses, "Name,AddressLine1,City,State,ZIP", 1, 1, 0))
     End Sub
 

@@ -98,6 +98,33 @@ Public Class TransactionTests
         Assert.Equal({"1003 Cancelled"}, left)
     End Sub
 
+    ''' <summary>
+    ''' Service records made elsewhere: one with a book document's code, type, date and reference
+    ''' code is that document, and one without a reference code is shown as missing from the books.
+    ''' </summary>
+    <Fact>
+    Public Sub RecordsMadeElsewhereAreMatchedToTheBooksOrShownMissing()
+        Settings(CompanyFolder:=books.Folder, CompanyCode:="BELLWOOD")
+        Licensed(Sub()
+                     Dim invoice = New AccountingSoftwareRoutines().GetTransactions(books.March(1), books.March(31), "All").Single(Function(t) t.code = "C1:1002")
+                     For Each made In {invoice, New TransactionModel With {.code = "C2:2001", .type = DocumentType.SalesInvoice, .date = books.March(12)}}
+                         Dim model As New CreateTransactionModel With {.code = made.code, .type = made.type, .date = made.date.Value, .referenceCode = made.referenceCode,
+                             .companyCode = "BELLWOOD", .addresses = New AddressesModel With {.singleLocation = New AddressLocationInfo With {.region = "WA", .country = "US"}}}
+                         model.lines.Add(New LineItemModel With {.amount = 100D})
+                         gblLocalClient.CreateTransaction(Nothing, model)
+                     Next
+                 End Sub)
+        Dim shown() As String = Nothing
+        [When](Of frmShowServerRecords)(Sub(f)
+                                            Raise(f.ComboBoxFrom, "Click")
+                                            shown = f.lvTransactions.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(3).Text & " " & i.ForeColor.Name).ToArray
+                                            f.Close()
+                                        End Sub)
+        [When](Of frmDate)(Sub(f) RaiseWith(f.MonthCalendar1, "DateSelected", New DateRangeEventArgs(books.March(1), books.March(1))))
+        Licensed(Sub() Run(Function() New frmShowServerRecords))
+        Assert.Equal({"1002 Black", "2001 Red"}, shown)
+    End Sub
+
     ''' <summary>A line the service sends with its optional numbers empty still gets its row.</summary>
     <Fact>
     Public Sub TransactionLinesListALineWithEmptyOptionalFields()

@@ -400,13 +400,14 @@ Public Class RecordClassTests
                       s.ShipToName = "Acme Receiving" : s.ShipToState = "CA" : s.ShipToZIP = "94105-1234" : s.ShipToCountry = "USA" : s.ShipToPhoneNumber = "415-555-0199"
                       s.ShipmentDate = #4/2/2024# : s.GUID = guid : s.ResidentialDelivery = True : s.IsCOD = True : s.CODAmount = 125.5
                       s.CashiersCheckOnly = True : s.ShipmentDescription = "Fragile parts" : s.ReadyHour = 10S
+                      s.ContactName = "Dana Whitfield-Morgan, Receiving" : s.HasInvoiceLineTotal = True
                       s.PackageWeight(1) = 2.5 : s.PackageWeight(50) = 70 : s.PackageTrackNum(1) = "1Z999AA10123456784" : s.PackageHasHandling(1) = True
                   End Sub,
                   Sub(n)
                       Dim s As New UPSShipment : s.Initialize(n)
-                      Assert.Equal(New Object() {"Acme Receiving", "CA", "94105-1234", "USA", "415-555-0199", #4/2/2024#, guid, True, False, True, 125.5, True, "Fragile parts", 10S, 2.5, 70.0, "1Z999AA10123456784", True},
+                      Assert.Equal(New Object() {"Acme Receiving", "CA", "94105-1234", "USA", "415-555-0199", #4/2/2024#, guid, True, False, True, 125.5, True, "Fragile parts", 10S, "Dana Whitfield-Morgan, Receiving", True, 2.5, 70.0, "1Z999AA10123456784", True},
                                    New Object() {s.ShipToName, s.ShipToState, s.ShipToZIP, s.ShipToCountry, s.ShipToPhoneNumber, s.ShipmentDate, s.GUID, s.ResidentialDelivery, s.SaturdayDelivery, s.IsCOD, s.CODAmount,
-                                                 s.CashiersCheckOnly, s.ShipmentDescription, s.ReadyHour, s.PackageWeight(1), s.PackageWeight(50), s.PackageTrackNum(1), s.PackageHasHandling(1)})
+                                                 s.CashiersCheckOnly, s.ShipmentDescription, s.ReadyHour, s.ContactName, s.HasInvoiceLineTotal, s.PackageWeight(1), s.PackageWeight(50), s.PackageTrackNum(1), s.PackageHasHandling(1)})
                   End Sub)
     End Sub
 
