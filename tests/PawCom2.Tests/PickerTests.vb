@@ -77,7 +77,8 @@ Public Class PickerTests
     End Sub
 
     ''' <summary>
-    ''' Runs Show; as soon as the dialog of type T is up, Act works it. Returns what Show returns.
+    ''' Runs Show; as soon as the dialog of type T is up and its Load handler (which may pump
+    ''' messages) has returned, Act works it. Returns what Show returns.
     ''' </summary>
     Private Shared Function Drive(Of T As Form)(ByVal Show As Func(Of Boolean), ByVal Act As Action(Of T)) As Boolean
         Dim failure As Exception = Nothing
@@ -85,6 +86,7 @@ Public Class PickerTests
             AddHandler timer.Tick, Sub()
                                        Dim dialog As T = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(f) f.Visible)
                                        If dialog Is Nothing Then Return
+                                       If New Diagnostics.StackTrace().GetFrames.Any(Function(s) s.GetMethod.Name.EndsWith("_Load") AndAlso s.GetMethod.DeclaringType.IsInstanceOfType(dialog)) Then Return
                                        timer.Stop()
                                        Try
                                            Act(dialog)
